@@ -540,7 +540,7 @@ Partial Public Class AuditData
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub AddNPTestingPatientsRow(ByVal row As NPTestingPatientsRow)
+        Public Overloads Sub AddNPTestingPatientsRow(ByVal row As NPTestingPatientsRow)
             Me.Rows.Add(row)
         End Sub
         

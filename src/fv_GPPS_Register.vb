@@ -1,0 +1,23 @@
+' Code-behind of the report fv_GPPS_Register.rpt (its layout is not available here).
+Option Strict Off
+Option Explicit On
+
+Imports CrystalDecisions.CrystalReports.Engine
+
+Public Class fv_GPPS_Register
+    Inherits ReportClass
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "fv_GPPS_Register.rpt"
+        End Get
+        Set(ByVal value As String)
+            'Do nothing
+        End Set
+    End Property
+
+End Class

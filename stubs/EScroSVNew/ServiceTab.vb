@@ -1,0 +1,114 @@
+' Part of the stand-in for the EScroSVNew framework library (not available here): a service's tab,
+' with its "group by" buttons and report buttons above the result tree and the summary output.
+' The tree's context menu offers "Debug" and the forced claims for nodes that allow them.
+Public Class ServiceTab
+    Private page As New TabPage
+    Private WithEvents tree As New TreeView
+    Private groupPanel As New FlowLayoutPanel
+    Private reportPanel As New FlowLayoutPanel
+    Friend OutputPanel As New FlowLayoutPanel
+    Private tips As New ToolTip
+    Private WithEvents menu As New ContextMenuStrip
+    Private WithEvents menuDebug As New ToolStripMenuItem("Debug")
+    Private WithEvents menuPrintClaim As New ToolStripMenuItem("Print forced claim")
+    Private WithEvents menuEmailClaim As New ToolStripMenuItem("E-mail forced claim")
+    Private menuNode As TreeNode
+
+    Public Sub New(ByVal title As String, ByVal images As ImageList)
+        page.Text = title
+        tree.Dock = DockStyle.Fill
+        tree.ImageList = images
+        tree.ShowNodeToolTips = True
+        tree.ContextMenuStrip = menu
+        menu.Items.AddRange(New ToolStripItem() {menuDebug, menuPrintClaim, menuEmailClaim})
+        groupPanel.Dock = DockStyle.Top
+        groupPanel.Height = 30
+        reportPanel.Dock = DockStyle.Top
+        reportPanel.Height = 34
+        OutputPanel.Dock = DockStyle.Fill
+        OutputPanel.FlowDirection = FlowDirection.TopDown
+        OutputPanel.WrapContents = False
+        OutputPanel.AutoScroll = True
+        Dim split As New SplitContainer
+        split.Dock = DockStyle.Fill
+        split.SplitterDistance = 380
+        split.Panel1.Controls.Add(tree)
+        split.Panel1.Controls.Add(groupPanel)
+        split.Panel2.Controls.Add(OutputPanel)
+        split.Panel2.Controls.Add(reportPanel)
+        page.Controls.Add(split)
+    End Sub
+
+    Friend ReadOnly Property Images() As ImageList
+        Get
+            Return tree.ImageList
+        End Get
+    End Property
+
+    Public Function GetTab() As TabPage
+        Return page
+    End Function
+
+    Public Sub addNode(ByVal node As TreeNode)
+        If node.TreeView IsNot Nothing Then node.Remove()
+        tree.Nodes.Add(node)
+    End Sub
+
+    Public Sub removeNode(ByVal node As TreeNode)
+        If tree.Nodes.Contains(node) Then tree.Nodes.Remove(node)
+    End Sub
+
+    Public Sub clearTree()
+        tree.Nodes.Clear()
+    End Sub
+
+    Public Sub AddReportButtons(ByVal ParamArray buttons() As Button)
+        For Each b As Button In buttons
+            b.AutoSize = True
+            reportPanel.Controls.Add(b)
+        Next
+    End Sub
+
+    Public Sub AddGroupButtons(ByVal ParamArray buttons() As RadioButton)
+        For Each b As RadioButton In buttons
+            b.AutoSize = True
+            groupPanel.Controls.Add(b)
+        Next
+    End Sub
+
+    Private Sub tree_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles tree.NodeMouseClick
+        If e.Button = MouseButtons.Right Then tree.SelectedNode = e.Node
+    End Sub
+
+    Private Sub tree_NodeMouseHover(ByVal sender As Object, ByVal e As TreeNodeMouseHoverEventArgs) Handles tree.NodeMouseHover
+        Dim info As TreeInfo = TryCast(e.Node.Tag, TreeInfo)
+        If info IsNot Nothing AndAlso info.ToolTipText <> "" Then
+            tips.ToolTipTitle = info.ToolTipTitle
+            tips.SetToolTip(tree, info.ToolTipText)
+        Else
+            tips.SetToolTip(tree, "")
+        End If
+    End Sub
+
+    Private Sub menu_Opening(ByVal sender As Object, ByVal e As CancelEventArgs) Handles menu.Opening
+        menuNode = tree.SelectedNode
+        Dim info As TreeInfo = If(menuNode Is Nothing, Nothing, TryCast(menuNode.Tag, TreeInfo))
+        Dim main As SVToolMain = SVToolMain.MainWindow
+        menuDebug.Visible = info IsNot Nothing AndAlso info.AllowDebug
+        menuPrintClaim.Visible = info IsNot Nothing AndAlso info.AllowForceClaim AndAlso main.EnablePrintForcedClaims
+        menuEmailClaim.Visible = info IsNot Nothing AndAlso info.AllowForceClaim AndAlso main.EnableEmailForcedClaims
+        e.Cancel = Not (menuDebug.Visible Or menuPrintClaim.Visible Or menuEmailClaim.Visible)
+    End Sub
+
+    Private Sub menuDebug_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuDebug.Click
+        SVToolMain.MainWindow.DebugNode(CType(menuNode.Tag, TreeInfo))
+    End Sub
+
+    Private Sub menuPrintClaim_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuPrintClaim.Click
+        SVToolMain.MainWindow.forceClaim(menuNode)
+    End Sub
+
+    Private Sub menuEmailClaim_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuEmailClaim.Click
+        SVToolMain.MainWindow.EmailForceClaim(menuNode)
+    End Sub
+End Class
