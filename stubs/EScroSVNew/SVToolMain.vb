@@ -606,8 +606,9 @@ Public Class SVToolMain
         For i As Integer = 0 To rows.Length - 1
             Dim trigger As DataRow = rows(i)
             Dim startDate As Date = CDate(trigger("StartDate")).Date
-            Dim describe As String = trigger("Surname") & ", " & trigger("Forename") & ", DOB: " & CDate(trigger("DateOfBirth")).ToString("dd/MM/yyyy") & _
-                "; Read code: " & trigger("ReadCode") & "(" & startDate.ToString("dd/MM/yyyy") & ")"
+            Dim describe As String = trigger("Surname").ToString & ", " & trigger("Forename").ToString & ", DOB: " & _
+                If(IsDBNull(trigger("DateOfBirth")), "", CDate(trigger("DateOfBirth")).ToString("dd/MM/yyyy")) & _
+                "; Read code: " & trigger("ReadCode").ToString & "(" & startDate.ToString("dd/MM/yyyy") & ")"
             If startDate > AuditEnd Then
                 If TriggerErrors IsNot Nothing Then TriggerErrors.Nodes.Add("Read code dated after the audit period: " & describe)
             ElseIf Not InPeriodOnly Or startDate >= AuditStart Then
