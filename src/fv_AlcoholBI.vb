@@ -547,6 +547,13 @@ Public Class fv_AlcoholBI
 
 
     ''' <summary>
+    ''' The "Debug" action on a patient runs RunDebug on the patient's audit rows.
+    ''' </summary>
+    Public Overrides Sub DebugPatient(ByVal PatientKey As String)
+        RunDebug(PatientKey, _AuditTable.Select("PatientKey = '" & PatientKey & "'"))
+    End Sub
+
+    ''' <summary>
     ''' Lists every candidate row for each debug row with the reason it passed, was a duplicate or
     ''' was omitted. Consumption is only listed when the screening falls in this audit year.
     ''' Follow-up is only checked once a BI was provided. MyBase.DebugPatient runs even when

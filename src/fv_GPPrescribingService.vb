@@ -195,6 +195,12 @@ Public Class fv_GPPrescribingService
     Protected Overrides Sub FillPatients()
         Dim PatientCode As Decimal = 0
 
+        ' The quarter holding AuditEnd, and the six and twelve months that end with it.
+        QuarterStart = New Date(SVToolMain.AuditEnd.Year, ((SVToolMain.AuditEnd.Month - 1) \ 3) * 3 + 1, 1)
+        QuarterEnd = QuarterStart.AddMonths(3).AddDays(-1)
+        SixMonthStart = QuarterStart.AddMonths(-3)
+        AnnualStart = QuarterStart.AddMonths(-9)
+
         Me._AuditTable.Clear()
 
         Dim filtered() As DataRow = _MainDataSet.Tables("Triggers").Select(Me.readcodes.GetTriggerWhere, "Surname ASC, Forename ASC, StartDate DESC")

@@ -531,8 +531,9 @@ Public Class fv_MinorInjury
         failnode.SelectedImageIndex = 13
 
 
-        ' An empty filter selects all rows. The sort gives alphabetical order by patient.
-        For Each Drow As DataRow In Me.AuditTable.Select("", "Surname, Forename, DateOfBirth")
+        ' Rows that failed in DoAudit are disabled and have no node. The sort gives alphabetical
+        ' order by patient.
+        For Each Drow As DataRow In Me.AuditTable.Select("Enabled = True", "Surname, Forename, DateOfBirth")
 
             Dim Pass As Boolean = CBool(Drow("Pass"))
             Dim thisNode As TreeNode = Me.nodes.getNode(CInt(Drow("NodeID")))

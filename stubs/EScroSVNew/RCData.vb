@@ -18,7 +18,7 @@ Public Class RCData
         Tables.Add(NewTable("Fails", "Service,Criteria,FailReason,PatientKey,Surname,Forename,DateOfBirth:Date,SeenBy,SeenByName,EncounterKey,StartDate:Date"))
         Tables.Add(NewTable("Debug", "Service,PatientKey,TriggerDate:Date,TriggerCode,StopDate:Date,StopCode,Criteria,Query,Passed:Boolean,ReadCode,EventDate:Date,Value,Source,Result"))
         Tables.Add(NewTable("Submit", "Service,TotalAmount:Double"))
-        Tables.Add(NewTable("Export", "PatientKey,CHINumber,Surname,Forename,DateOfBirth:Date,SeenBy,Service,ServiceCode,ClaimDate:Date,Amount:Decimal"))
+        Tables.Add(NewTable("Export", "Service,ServiceCode,ClaimDate:Date,Amount:Decimal,CHINumber,Surname,Forename,DateOfBirth:Date,SeenBy,PatientKey"))
         Tables.Add(NewTable("Financial", "Service,Claims:Integer,Budget:Decimal,Value:Decimal"))
     End Sub
 
@@ -60,7 +60,7 @@ Public Class RCData
     End Function
 
     ''' <summary>The ReadCodes table: one row per coded event.</summary>
-        Public Class ReadcodesDataTable
+    Public Class ReadcodesDataTable
         Inherits DataTable
 
         Public Sub New()

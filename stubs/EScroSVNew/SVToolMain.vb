@@ -128,6 +128,8 @@ Public Class SVToolMain
         exportGrid.Dock = DockStyle.Fill
         exportGrid.ReadOnly = True
         exportGrid.AllowUserToAddRows = False
+        ExportBindingSource.DataSource = RcData
+        ExportBindingSource.DataMember = "Export"
         exportGrid.DataSource = ExportBindingSource
         PanelExport.Dock = DockStyle.Fill
         PanelExport.Controls.Add(exportGrid)
@@ -284,7 +286,7 @@ Public Class SVToolMain
         runStarted = True
         LoadRunData(practice)
 
-        ExportBindingSource.DataSource = Nothing
+        ExportBindingSource.RaiseListChangedEvents = False
         progressBar.Value = 0
         SetStatusText("Auditing " & AuditStart.ToString("MMMM yyyy") & "...")
         MainBackgroundWorker.RunWorkerAsync()
@@ -326,8 +328,8 @@ Public Class SVToolMain
             TabControlServices.Visible = True
             TabControlServices.SelectedIndex = If(TabControlServices.TabPages.Count > 1, 1, 0)
         End If
-        ExportBindingSource.DataSource = RcData
-        ExportBindingSource.DataMember = "Export"
+        ExportBindingSource.RaiseListChangedEvents = True
+        ExportBindingSource.ResetBindings(True)
         progressBar.Value = 100
 
         Dim message As String = "Audit for " & AuditStart.ToString("MMMM yyyy") & " complete." & vbCrLf & _
@@ -668,7 +670,7 @@ Public Class SVToolMain
 
     Private Shared Sub CopyPatient(ByVal row As DataRow, ByVal dest As DataRow)
         For Each name As String In New String() {"PatientKey", "CHINumber", "Surname", "Forename", "DateOfBirth"}
-            If row.Table.Columns.Contains(name) Then dest(name) = row(name)
+            If row.Table.Columns.Contains(name) And dest.Table.Columns.Contains(name) Then dest(name) = row(name)
         Next
     End Sub
 
@@ -680,8 +682,8 @@ Public Class SVToolMain
         Dim export As DataRow = ds.Tables("Export").NewRow
         CopyPatient(row, export)
         If row.Table.Columns.Contains("SeenByName") Then export("SeenBy") = row("SeenByName")
-        export("Service") = service
-        export("ServiceCode") = serviceCode
+        export("Service") = If(service, "")
+        export("ServiceCode") = If(serviceCode, "")
         export("ClaimDate") = claimDate
         export("Amount") = amount
         SyncLock ds.Tables("Export")
@@ -692,9 +694,9 @@ Public Class SVToolMain
     Public Shared Sub addToFails(ByVal ds As DataSet, ByVal service As String, ByVal criteria As String, ByVal failReason As String, ByVal row As DataRow)
         Dim fail As DataRow = ds.Tables("Fails").NewRow
         CopyPatient(row, fail)
-        fail("Service") = service
-        fail("Criteria") = criteria
-        fail("FailReason") = failReason
+        fail("Service") = If(service, "")
+        fail("Criteria") = If(criteria, "")
+        fail("FailReason") = If(failReason, "")
         For Each pair As String() In New String()() {New String() {"SeenBy", "SeenByClinicianCode"}, New String() {"SeenByName", "SeenByName"}, _
                 New String() {"EncounterKey", "EncounterKey"}, New String() {"StartDate", "StartDate"}}
             If row.Table.Columns.Contains(pair(1)) Then fail(pair(0)) = row(pair(1))

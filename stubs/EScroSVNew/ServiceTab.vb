@@ -29,14 +29,16 @@ Public Class ServiceTab
         OutputPanel.FlowDirection = FlowDirection.TopDown
         OutputPanel.WrapContents = False
         OutputPanel.AutoScroll = True
-        Dim split As New SplitContainer
-        split.Dock = DockStyle.Fill
-        split.SplitterDistance = 380
-        split.Panel1.Controls.Add(tree)
-        split.Panel1.Controls.Add(groupPanel)
-        split.Panel2.Controls.Add(OutputPanel)
-        split.Panel2.Controls.Add(reportPanel)
-        page.Controls.Add(split)
+        Dim treeSide As New Panel With {.Dock = DockStyle.Fill}
+        treeSide.Controls.AddRange(New Control() {tree, groupPanel})
+        Dim outputSide As New Panel With {.Dock = DockStyle.Fill}
+        outputSide.Controls.AddRange(New Control() {OutputPanel, reportPanel})
+        Dim layout As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2, .RowCount = 1}
+        layout.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 55))
+        layout.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 45))
+        layout.Controls.Add(treeSide, 0, 0)
+        layout.Controls.Add(outputSide, 1, 0)
+        page.Controls.Add(layout)
     End Sub
 
     Friend ReadOnly Property Images() As ImageList

@@ -95,7 +95,7 @@ Public Class outputDisplay
             If item.Icon >= 0 AndAlso tab.Images IsNot Nothing AndAlso item.Icon < tab.Images.Images.Count Then
                 label.Image = tab.Images.Images(item.Icon)
                 label.ImageAlign = ContentAlignment.MiddleLeft
-                label.Padding = New Padding(18, 0, 0, 0)
+                label.Text = "      " & item.Text
             End If
             If item.ToolTip <> "" Then tips.SetToolTip(label, item.ToolTip)
             panel.Controls.Add(label)
