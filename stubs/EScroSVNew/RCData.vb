@@ -16,7 +16,7 @@ Public Class RCData
         Tables.Add(NewTable("Triggers", "PatientKey,CHINumber,Surname,Forename,DateOfBirth:Date,SeenByClinicianCode,RegisteredClinicianCode,ReadCode,EncounterKey,StartDate:Date,DateRecorded:Date,Extension,Sex,IsDeducted:Boolean,DeductionDate:Date"))
         Tables.Add(NewTable("Clinicians", "Code,Name"))
         Tables.Add(NewTable("Fails", "Service,Criteria,FailReason,PatientKey,Surname,Forename,DateOfBirth:Date,SeenBy,SeenByName,EncounterKey,StartDate:Date"))
-        Tables.Add(NewTable("Debug", "Service,PatientKey,TriggerDate:Date,TriggerCode,StopDate:Date,StopCode,Criteria,Query,Passed:Boolean,ReadCode,EventDate:Date,Value,Source,Result"))
+        Tables.Add(NewTable("Debug", "Criteria,Passed:Boolean,ReadCode,EventDate:Date,Value,Source,Result,TriggerDate:Date,TriggerCode,StopDate:Date,StopCode,Query,Service,PatientKey"))
         Tables.Add(NewTable("Submit", "Service,TotalAmount:Double"))
         Tables.Add(NewTable("Export", "Service,ServiceCode,ClaimDate:Date,Amount:Decimal,CHINumber,Surname,Forename,DateOfBirth:Date,SeenBy,PatientKey"))
         Tables.Add(NewTable("Financial", "Service,Claims:Integer,Budget:Decimal,Value:Decimal"))

@@ -83,6 +83,7 @@ Public Class SVToolMain
 
     Public Sub New()
         MainWindow = Me
+        EnhancedService.Registered.Clear()
         Text = "EScro SV Tool"
         MainBackgroundWorker.WorkerReportsProgress = True
         ShowErrors.CheckOnClick = False

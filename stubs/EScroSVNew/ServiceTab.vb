@@ -78,8 +78,11 @@ Public Class ServiceTab
         Next
     End Sub
 
-    Private Sub tree_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles tree.NodeMouseClick
-        If e.Button = MouseButtons.Right Then tree.SelectedNode = e.Node
+    ''' <summary>
+    ''' A right click selects the node under the mouse before the context menu opens.
+    ''' </summary>
+    Private Sub tree_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tree.MouseDown
+        If e.Button = MouseButtons.Right Then tree.SelectedNode = tree.GetNodeAt(e.Location)
     End Sub
 
     Private Sub tree_NodeMouseHover(ByVal sender As Object, ByVal e As TreeNodeMouseHoverEventArgs) Handles tree.NodeMouseHover
@@ -96,10 +99,10 @@ Public Class ServiceTab
         menuNode = tree.SelectedNode
         Dim info As TreeInfo = If(menuNode Is Nothing, Nothing, TryCast(menuNode.Tag, TreeInfo))
         Dim main As SVToolMain = SVToolMain.MainWindow
-        menuDebug.Visible = info IsNot Nothing AndAlso info.AllowDebug
-        menuPrintClaim.Visible = info IsNot Nothing AndAlso info.AllowForceClaim AndAlso main.EnablePrintForcedClaims
-        menuEmailClaim.Visible = info IsNot Nothing AndAlso info.AllowForceClaim AndAlso main.EnableEmailForcedClaims
-        e.Cancel = Not (menuDebug.Visible Or menuPrintClaim.Visible Or menuEmailClaim.Visible)
+        menuDebug.Available = info IsNot Nothing AndAlso info.AllowDebug
+        menuPrintClaim.Available = info IsNot Nothing AndAlso info.AllowForceClaim AndAlso main.EnablePrintForcedClaims
+        menuEmailClaim.Available = info IsNot Nothing AndAlso info.AllowForceClaim AndAlso main.EnableEmailForcedClaims
+        e.Cancel = Not (menuDebug.Available Or menuPrintClaim.Available Or menuEmailClaim.Available)
     End Sub
 
     Private Sub menuDebug_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuDebug.Click
