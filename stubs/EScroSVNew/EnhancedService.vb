@@ -173,6 +173,7 @@ Public MustInherit Class EnhancedService
                 SVToolMain.SetStatusText(ServiceName & ": Auditing " & row("Surname") & ", " & row("Forename"))
                 Dim chi As String = If(IsDBNull(row("CHINumber")), "", CStr(row("CHINumber")))
                 Dim info As New TreeInfo(CStr(row("Surname")), CStr(row("Forename")), CDate(row("DateOfBirth")), chi, CStr(row("PatientKey")), ServiceName)
+                info.AllowDebug = True
                 If AuditPatient(info, CDate(row("StartDate")).Date, CStr(row("Readcode")), row) Then noPatientsFound = False
             Catch ex As Exception
                 Dim errorNode As New TreeNode(row("Surname").ToString & "; " & row("Forename").ToString & "; CHI: " & row("CHINumber").ToString)
