@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-Imports System.Data
 Imports System.ComponentModel
 Imports EScroSVNew
 Imports EScroSVNew.SVToolMain

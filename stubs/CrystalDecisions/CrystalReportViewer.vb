@@ -4,11 +4,7 @@
 Option Strict On
 Option Explicit On
 
-Imports System.Collections.Generic
-Imports System.Data
-Imports System.Drawing
 Imports System.Globalization
-Imports System.Windows.Forms
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 

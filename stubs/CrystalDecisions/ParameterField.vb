@@ -4,8 +4,6 @@
 Option Strict On
 Option Explicit On
 
-Imports System.Collections.Generic
-
 Namespace CrystalDecisions.Shared
 
     ''' <summary>
@@ -13,24 +11,12 @@ Namespace CrystalDecisions.Shared
     ''' </summary>
     Public Class ParameterField
 
-        Private _currentValues As New ParameterValues
-
-        Public Sub New()
-        End Sub
-
         Public Property Name As String
 
         ''' <summary>
-        ''' The values given to the parameter (setting Nothing empties them).
+        ''' The values given to the parameter.
         ''' </summary>
-        Public Property CurrentValues As ParameterValues
-            Get
-                Return _currentValues
-            End Get
-            Set(value As ParameterValues)
-                _currentValues = If(value, New ParameterValues)
-            End Set
-        End Property
+        Public ReadOnly Property CurrentValues As New ParameterValues
 
     End Class
 

@@ -4,9 +4,7 @@
 Option Strict On
 Option Explicit On
 
-Imports System.Collections.Generic
 Imports System.Collections.ObjectModel
-Imports System.Data
 Imports CrystalDecisions.Shared
 
 Namespace CrystalDecisions.CrystalReports.Engine
@@ -35,7 +33,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
         ''' </summary>
         Public ReadOnly Property ParameterFields(name As String) As ParameterField
             Get
-                If name Is Nothing Then Throw New ArgumentNullException(NameOf(name))
                 Dim field As ParameterField = Nothing
                 If Not _fieldsByName.TryGetValue(name, field) Then
                     field = New ParameterField With {.Name = name}
@@ -49,33 +46,19 @@ Namespace CrystalDecisions.CrystalReports.Engine
         ''' <summary>
         ''' Every parameter field, in the order of first use (read back by the viewer).
         ''' </summary>
-        Public ReadOnly Property AllParameterFields As ReadOnlyCollection(Of ParameterField)
+        Friend ReadOnly Property AllParameterFields As ReadOnlyCollection(Of ParameterField)
             Get
                 Return _fields.AsReadOnly()
             End Get
         End Property
 
         ''' <summary>
-        ''' Binds the report to a DataTable or a DataView (Nothing unbinds it). The rows are read
-        ''' when the report is shown; a DataView's row filter and sort are kept.
+        ''' Binds the report to a DataTable or a DataView. The rows are read when the report is
+        ''' shown; a DataView's row filter and sort are kept.
         ''' </summary>
         Public Sub SetDataSource(dataSource As Object)
-            If dataSource Is Nothing OrElse TypeOf dataSource Is DataTable OrElse TypeOf dataSource Is DataView Then
-                _dataSource = dataSource
-            Else
-                Throw New ArgumentException("The report data source must be a DataTable or a DataView, not " &
-                                            dataSource.GetType().FullName & ".", NameOf(dataSource))
-            End If
+            _dataSource = dataSource
         End Sub
-
-        ''' <summary>
-        ''' What was last passed to SetDataSource (a DataTable, a DataView or Nothing).
-        ''' </summary>
-        Public ReadOnly Property DataSource As Object
-            Get
-                Return _dataSource
-            End Get
-        End Property
 
         ''' <summary>
         ''' The report's title: ResourceName without ".rpt", or else the class name.

@@ -1,7 +1,5 @@
 ' Part of the stand-in for the EScroSVNew framework library (not available here).
 
-Imports System.Linq
-
 ''' <summary>
 ''' Collects a service's debug trace per patient (trigger, criteria, events) and writes it into the
 ''' Debug table on request.

@@ -1,7 +1,5 @@
 ' Part of the stand-in for the EScroSVNew framework library (not available here).
 
-Imports System.Linq
-
 ''' <summary>
 ''' Read-code groups of a service. Trigger entries come from AddTrigger, criteria entries from Add.
 ''' The filters are DataTable.Select expressions on column ReadCode. A code matches by its stem, as
