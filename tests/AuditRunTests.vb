@@ -6,6 +6,8 @@ Public Class AuditRunTests
     <Fact>
     Public Sub MonthRunAuditsEveryEnabledServiceAndListsItsClaims()
         Using d As New AppDriver
+            Assert.Equal("Run for November " & If(Now.Month > 11, Now.Year, Now.Year - 1), d.Main.btnRunNov.Text)
+            Assert.Equal("Run for December " & (Now.Year - 1), d.Main.btnRunDec.Text)
             d.RunMonth(11)
             For Each title As String In {"Alcohol BI", "Falls Prevention", "GP Prescribing Service", "IUCD", "Learning Disabilities",
                                          "Minor Injury", "Minor Surgery", "Near-Patient Testing"}
