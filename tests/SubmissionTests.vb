@@ -68,6 +68,23 @@ Public Class SubmissionTests
     End Sub
 
     <Fact>
+    Public Sub SendingAMarchSubmissionLaunchesTheEndOfYearTool()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath, "drarolio-eoy-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim tool As String = IO.Path.Combine(folder, "eoy.sh")
+        IO.File.WriteAllText(tool, "#!/bin/sh" & vbLf & "touch " & folder & "/ran" & vbLf)
+        Process.Start("chmod", "+x " & tool).WaitForExit()
+        Using d As New AppDriver(New Dictionary(Of String, String) From {{"EOYProgram", tool}})
+            d.RunMonth(3)
+            d.ClickMenu("File", "Send submission")
+            Assert.EndsWith("The end of year tool will launch when you click OK.", d.Messages.Last)
+            AppDriver.Pump(2)
+            Assert.True(IO.File.Exists(IO.Path.Combine(folder, "ran")))
+        End Using
+        IO.Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
     Public Sub SendWithoutACHPAsksForTheSettingsAndSendsNothing()
         Using sink As New MailSink, d As New AppDriver(New Dictionary(Of String, String) From {
                 {"CHP", Nothing}, {"MailRoute", "SMTP"}, {"MailServer", sink.Server}, {"UserEmail", "practice@riverside.example"}})

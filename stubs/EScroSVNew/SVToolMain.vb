@@ -256,6 +256,7 @@ Public Class SVToolMain
         AuditEnd = firstDay.AddMonths(1).AddDays(-1)
         AuditDuration = 1
         startOfYear = New Date(If(AuditEnd.Month >= 4, AuditEnd.Year, AuditEnd.Year - 1), 4, 1)
+        LaunchEOY = AuditEnd.Month = 3
     End Sub
 
     Private Sub StartRun(ByVal serviceName As String, ByVal freshPeriod As Boolean)
@@ -778,7 +779,8 @@ Public Class SVToolMain
         Try
             Using message As New Net.Mail.MailMessage(If(UserEmail = "", "escro@localhost", UserEmail), toAddress, subject, body)
                 For Each file As String In New String() {claimFile, auditFile, auditCSV}
-                    If file <> "" Then message.Attachments.Add(New Net.Mail.Attachment(file))
+                    ' Read into memory: under Mono disposing the message leaves an attachment's file open.
+                    If file <> "" Then message.Attachments.Add(New Net.Mail.Attachment(New IO.MemoryStream(IO.File.ReadAllBytes(file)), IO.Path.GetFileName(file)))
                 Next
                 Dim client As New Net.Mail.SmtpClient
                 If UseSMTPmail Then
