@@ -18,7 +18,7 @@ Public Class SVToolMain
     Public ReportsMenu As New ToolStripMenuItem("&Reports")
     Public WithEvents ShowErrors As New ToolStripMenuItem("Show &errors")
     Public WithEvents ImportDebugMenu As New ToolStripMenuItem("&Import debug data...")
-    Public WithEvents btnEndOfYearRep As New ToolStripMenuItem("&End of year report")
+    Public btnEndOfYearRep As New ToolStripMenuItem("&End of year report")
     Public WithEvents Test2ToolStripMenuItem As New ToolStripMenuItem("Test 2")
     Public WithEvents MainBackgroundWorker As New BackgroundWorker
     Public WithEvents btnRunJan As New Button, btnRunFeb As New Button, btnRunMar As New Button, btnRunApr As New Button
@@ -481,11 +481,6 @@ Public Class SVToolMain
         MessageBox.Show("Run an audit before making a submission.", "Submission", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Return True
     End Function
-
-    Private Sub btnEndOfYearRep_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEndOfYearRep.Click
-        Dim eoy As New EOYDownloader(localName)
-        If eoy.Available Then eoy.RunEOY(False) Else MessageBox.Show("The end of year tool is not available.")
-    End Sub
 
     Private Sub linkNews_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles linkNews.LinkClicked
         Try
