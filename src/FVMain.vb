@@ -410,7 +410,7 @@ Public Class FVMain
             removeRunMenuItem("LearnDis")
             If LearnDis.NoPatients Then
                 If CurrentService = "" Or CurrentService = "LearnDis" Then
-                    AuditNoPatients.Add("Leaning Disabilities")
+                    AuditNoPatients.Add("Learning Disabilities")
                 End If
             Else
                 rebuild = True
@@ -740,6 +740,7 @@ Public Class FVMain
                 patientInfoNode = ClaimNode.Tag
             End If
         End If
+        If patientInfoNode Is Nothing Then Exit Sub
         Dim Problems As String = ""
         For Each childNode As TreeNode In ClaimNode.Nodes
             If childNode.ImageIndex = 13 Then
@@ -1036,8 +1037,9 @@ Public Class FVMain
         End If
 
         If SubmissionFile <> "" Then
+            Dim fs As IO.FileStream = Nothing
             Try
-                Dim fs As New IO.FileStream(submitDIR & "\" & SubmissionFile, IO.FileMode.Create)
+                fs = New IO.FileStream(submitDIR & "\" & SubmissionFile, IO.FileMode.Create)
                 ' The file is written as UTF-16 (Encoding.Unicode). The declaration below carries
                 ' the version only, with no encoding attribute.
                 Dim textWriter As New Xml.XmlTextWriter(fs, System.Text.Encoding.Unicode)
@@ -1147,6 +1149,8 @@ Public Class FVMain
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 SubmissionXML = ""
+            Finally
+                If fs IsNot Nothing Then fs.Close()
             End Try
         Else
             SubmissionXML = ""

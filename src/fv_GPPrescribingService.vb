@@ -265,6 +265,7 @@ Public Class fv_GPPrescribingService
                     End If
 
                     If Not Deducted Then
+                        newrow("NotRegistered") = IsDeducted
                         Try
                             ' If the audit table's constraints reject the row, it is reported as a
                             ' duplicate and skipped.
@@ -337,16 +338,19 @@ Public Class fv_GPPrescribingService
         Dim ExitDesc As String = ""
 
         ' Codes come newest first. A start code older than the current start moves the episode
-        ' start back. A stop code dated after the start sets the stop date, and older qualifying
-        ' stops overwrite it, so the earliest stop after the start wins. The first stop on or
-        ' before the start ends the scan, which keeps earlier episodes out. Example: with a start
-        ' of 01/05, a stop on 01/07 is kept and a stop on 01/03 ends the loop.
+        ' start back. A stop code dated after AuditEnd is skipped. A stop code dated after the
+        ' start sets the stop date, and older qualifying stops overwrite it, so the earliest stop
+        ' after the start wins. The first stop on or before the start ends the scan, which keeps
+        ' earlier episodes out. Example: with a start of 01/05, a stop on 01/07 is kept and a stop
+        ' on 01/03 ends the loop.
         For Each rc As EScroSVNew.RCData.ReadcodesRow In DMC
             If Me.readcodes.GetFlag(rc.Readcode) = 1 Then
                 If rc.StartDate.Date < StartDate Then
                     StartDate = rc.StartDate.Date
                     patient.StartDate = rc.StartDate.Date
                 End If
+
+            ElseIf rc.StartDate.Date > SVToolMain.AuditEnd Then
 
             ElseIf rc.StartDate.Date > StartDate Then
                 StopDate = rc.StartDate.Date
@@ -396,6 +400,7 @@ Public Class fv_GPPrescribingService
         If patient.Included Then
             counts.Patients.Incriment()
             If patient.OnRegister Then counts.OnRegister.Incriment()
+            If patient.NotRegistered Then counts.UnregisteredPatients.Incriment()
 
             Dim AuditStart As DateTime
             If StopDate = Nothing Then AuditStart = SVToolMain.AuditEnd Else AuditStart = StopDate
@@ -509,7 +514,7 @@ Public Class fv_GPPrescribingService
                         ElseIf CDate(rc.StartDate).Date >= AnnualCriteria And CDate(rc.StartDate).Date < QuarterStart Then
                             SVToolMain.addNode(ManageNode, 0, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Substance misuse clinical management plan " & readcodes.GetDescription(rc.Readcode), "Not recorded during the current quarter." & ControlChars.NewLine & "Read code: " & rc("ReadCode"), "Clinical Management Plan", Color.DarkGray)
 
-                        Else
+                        ElseIf CDate(rc.StartDate).Date < AnnualCriteria Then
                             Exit For
                         End If
 
@@ -548,10 +553,12 @@ Public Class fv_GPPrescribingService
                     ' whether or not it passes.
                     If patient.IsScriptNull Then patient.Script = rx.DateIssued
 
-                    ' No AuditEnd upper bound here, unlike attendance and management. Any script
-                    ' issued on or after QuarterStart passes.
+                    ' As with attendance and management, a script issued from QuarterStart to
+                    ' AuditEnd passes, and a later one is skipped.
                     If rx.DateIssued >= AnnualCriteria Then
-                        If rx.DateIssued.Date >= QuarterStart Then
+                        If rx.DateIssued.Date > SVToolMain.AuditEnd Then
+
+                        ElseIf rx.DateIssued.Date >= QuarterStart Then
                             SVToolMain.addNode(ScriptNode, 12, rx.DateIssued.ToString("dd/MM/yyyy") & " - " & rx.DrugName, "BNF Code: " & rx.BNFCode, "Substitute Medication Prescription", Color.DarkGreen)
                             ScriptCriteria = True
 
@@ -855,7 +862,6 @@ Public Class fv_GPPrescribingService
         output.AddCriteria("Hep. B Immunisations", counts.BP_HepB_Immunisation.Value, counts.Patients.Value - counts.BP_HepB_Immunisation.Value)
         output.AddCriteria("Hep. C Screening", counts.BP_HepC_Screening.Value, counts.Patients.Value - counts.BP_HepC_Screening.Value)
         output.AddCriteria("HIV Screening", counts.BP_HIV_Screening.Value, counts.Patients.Value - counts.BP_HIV_Screening.Value)
-        output.AddCriteria("Toxicology Screening", counts.BP_Toxicology.Value, counts.Patients.Value - counts.BP_Toxicology.Value)
         output.AddCriteria("Injecting Status", counts.BP_InjectingStatus.Value, counts.Patients.Value - counts.BP_InjectingStatus.Value)
         output.AddCriteria("Christo Inventory", counts.BP_Christo.Value, counts.Patients.Value - counts.BP_Christo.Value)
         output.AddCriteria("Dependent Children", counts.BP_ChildrenContact.Value, counts.Patients.Value - counts.BP_ChildrenContact.Value)
@@ -978,7 +984,7 @@ Public Class fv_GPPrescribingService
 
                         For Each rx As EScroSVNew.RCData.ScriptsRow In scrip
                             Dim extension As String = ""
-                            If rx.DateIssued.Date >= QuarterStart Then
+                            If rx.DateIssued.Date >= QuarterStart And rx.DateIssued.Date <= SVToolMain.AuditEnd Then
                                 extension = "Passed: Script recorded in current quarter"
                                 dc.passed = True
 
@@ -1062,7 +1068,7 @@ Public Class fv_GPPrescribingService
                         Next
 
                         'EmploymentStatus
-                        DebugDMExists(PList, pd, Me.readcodes.GetWhere("employment status"), "Best Practice 13: Employment Status")
+                        DebugDMDate(PList, pd, Me.readcodes.GetWhere("employment status"), AnnualStart, "Best Practice 13: Employment Status")
                     End If
                 End If
             Next
@@ -1480,7 +1486,6 @@ Public Class fv_GPPrescribingService
             "Hep. B Immunisations: " & counts.BP_HepB_Immunisation.Value & ControlChars.NewLine & _
             "Hep. C Screening: " & counts.BP_HepC_Screening.Value & ControlChars.NewLine & _
             "HIV Screening: " & counts.BP_HIV_Screening.Value & ControlChars.NewLine & _
-            "Toxicology Screening: " & counts.BP_Toxicology.Value & ControlChars.NewLine & _
             "Injecting Status: " & counts.BP_InjectingStatus.Value & ControlChars.NewLine & _
             "Christo Inventory: " & counts.BP_Christo.Value & ControlChars.NewLine & _
             "Dependent Children: " & counts.BP_ChildrenContact.Value & ControlChars.NewLine & _

@@ -329,9 +329,9 @@ Public Class fv_IUCD
                     Next
                     If patientExists(patientKey) Then
                         thisPatient = getPatient(patientKey)
-                        p("FirstEntry") = True
                     Else
                         thisPatient = newPatient(patientKey, surname, forename, chi, dob)
+                        p("FirstEntry") = True
                     End If
                     Dim pass As Boolean = False
                     Select Case ReadCodes.GetTriggerFlag(readcode)
@@ -764,7 +764,7 @@ Public Class fv_IUCD
             AddToFinancial(MainDataSet, "IUCD", Counts.GetCount("FitPass") + Counts.GetCount("Paid Annual Checks") + Counts.GetCount("Paid Removals") + Counts.GetCount("Paid 6 week checks"), TotalBudget, ProjectedTotal)
         End If
         AuditState = True
-        Return Counts.GetCount("FitPass") + Counts.GetCount("Paid Annual Checks") + Counts.GetCount("Paid Removals")
+        Return Counts.GetCount("FitPass") + Counts.GetCount("Paid Annual Checks") + Counts.GetCount("Paid Removals") + Counts.GetCount("Paid 6 week checks")
     End Function
     Public ReadOnly Property FittingClaims() As Integer
         Get

@@ -293,9 +293,10 @@ Public Class fv_MinorInjury
                             ' is this code a diagnosis?
 
                             Dim [type] As String = ReadCodes.GetCriteriaName(codeRC)
-                            ' After the loop, thisDiagnosis holds whatever the last row examined
-                            ' left. An unrecognised code blanks it in Case Else, so the export
-                            ' description can end up as just ServiceName.
+                            ' After the loop, thisDiagnosis holds the description of the last
+                            ' diagnosis or referral examined. An unrecognised code puts back the
+                            ' earlier value in Case Else.
+                            Dim lastDiagnosis As String = thisDiagnosis
                             thisDiagnosis = ReadCodes.GetDescription(codeRC)
 
 
@@ -363,7 +364,7 @@ Public Class fv_MinorInjury
                                     SVToolMain.addNode(pNode, SVToolMain.TreeIcon.Diamond, codedate.ToString("dd/MM/yyyy") + " - Referral: " + thisDiagnosis, "Read code: " + codeRC, "Referral", Color.DarkGreen)
                                     passed = True
                                 Case Else
-                                    thisDiagnosis = ""
+                                    thisDiagnosis = lastDiagnosis
 
                             End Select
                         Next

@@ -565,7 +565,7 @@ Public Class fv_MinorSurgery
                                     ' A procedure reaching this point was found on the claim date,
                                     ' so the procedure criterion is passed as True and only
                                     ' consent decides the result.
-                                    AddResult(P, procedure, True, AddedConsent)
+                                    AddResult(P, procedure, True, AddedConsent, EntryDate)
                                 End If
                             End If
                         Next
@@ -609,7 +609,7 @@ Public Class fv_MinorSurgery
                         ' entry in the window. A consent found here is not added to the "Consent"
                         ' counter.
                         If Not AddedConsent Then SVToolMain.addToFails(MainDataSet, "Minor Surgery", "Consent", "No entry for consent, must be recorded no more than 28 days prior to enhanced service", AuditRow)
-                        AddResult(P, 0, False, AddedConsent)
+                        AddResult(P, 0, False, AddedConsent, EntryDate)
                         HasFails = True
                     End If
                 Catch ex As Exception
@@ -750,7 +750,7 @@ Public Class fv_MinorSurgery
     ''' holds the tariff even for a failed procedure, so Pass is what tells earned from unearned. An
     ''' unknown type is written as "Not Found" with a payment of 0.
     ''' </summary>
-    Private Sub AddResult(ByVal p As Patient, ByVal ProcedureID As Integer, ByVal PassProcedure As Boolean, ByVal PassConsent As Boolean)
+    Private Sub AddResult(ByVal p As Patient, ByVal ProcedureID As Integer, ByVal PassProcedure As Boolean, ByVal PassConsent As Boolean, ByVal StartDate As Date)
         Dim NewRow As DataRow = MinSurResults.NewRow
 
         NewRow.Item("PatientKey") = p.PatientKey
@@ -758,6 +758,7 @@ Public Class fv_MinorSurgery
         NewRow.Item("Forename") = p.Forename
         NewRow.Item("DateOfBirth") = p.DateOfBirth
         NewRow.Item("SeenBy") = p.SeenBy
+        NewRow.Item("StartDate") = StartDate
 
         NewRow.Item("Pass") = PassProcedure And PassConsent
 
@@ -837,7 +838,7 @@ Public Class fv_MinorSurgery
                         End If
                         If CriteriaDate < entryDate Then EventText = "Before date of enhanced service"
                         NewCriteriaObject.addEvent(CType(CriteriaRow.Item("ReadCode"), String), CriteriaDate, "", CType(CriteriaRow.Item("Source"), String), EventText)
-                        PreviousReadcode = CriteriaRow.Item("Readcode")
+                        If CriteriaDate = entryDate Then PreviousReadcode = CriteriaRow.Item("Readcode")
                     Next
                 End If
                 'Consent

@@ -23,7 +23,7 @@ Public Class fv_NearPatientTesting
         "BNFCode LIKE '130503%' OR BNFCode LIKE '080105%' OR BNFCode LIKE '050110%' OR BNFCode LIKE '130502%'"
     Const ServiceName As String = "Near Patient: "
     Const ServiceCode As String = ""
-    Private HasFails As Boolean = True
+    Private HasFails As Boolean = False
 
 #Region "Patient class"
     Protected patients As New Collection(Of NPpatient)
@@ -1229,8 +1229,9 @@ Public Class fv_NearPatientTesting
                                 ' The exclude rows are sorted oldest first, so excludeDate becomes
                                 ' the earliest exclusion on or after this treatment's script
                                 ' window start. excluded and excludeDate are declared per patient,
-                                ' not per treatment, so once set they stay set for this patient's
-                                ' later treatments.
+                                ' so they are cleared for each treatment.
+                                excluded = False
+                                excludeDate = Nothing
                                 For Each excludeRow As RCData.ReadcodesRow In dr
                                     If excludeRow.StartDate.Date >= scriptExpiry.Date Then
                                         excluded = True

@@ -60,6 +60,56 @@ Public Class ServiceResultTests
     End Sub
 
     <Fact>
+    Public Sub GPPrescribingLeavesOutEntriesDatedAfterTheAuditEnd()
+        Using d As New AppDriver
+            d.Main.ReportsDB = d.Practice(AppDriver.SamplePractice,
+                Sub(data)
+                    Dim codes As DataTable = data.Tables("ReadCodes")
+                    Dim attended As DataRow = codes.Select("PatientKey = 'P701' AND ReadCode = '9No5.'").Single
+                    Dim later As Date = CDate(attended("StartDate")).AddDays(30)
+                    For Each code As String In {"9HC3.", "9k50."}
+                        Dim row As DataRow = codes.NewRow
+                        row.ItemArray = attended.ItemArray
+                        row("ReadCode") = code
+                        row("StartDate") = later
+                        codes.Rows.Add(row)
+                    Next
+                    data.Tables("Scripts").Select("PatientKey = 'P702'").Single()("DateIssued") = later
+                End Sub)
+            d.RunMonth(11)
+            Dim summary As String = AppDriver.Output(d.Tab("GP Prescribing Service"))
+            Assert.Contains("Number of patients who completed the enhanced service this quarter: 0", summary)
+            Assert.Contains("Management Plan: 2 passed, 0 failed", summary)
+            Assert.Contains("Subs. Medication Prescribing: 1 passed, 1 failed", summary)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NearPatientTestingExclusionCountsOnlyInsideEachDrugsScriptWindow()
+        Using d As New AppDriver
+            d.Main.ReportsDB = d.Practice(AppDriver.SamplePractice,
+                Sub(data)
+                    Dim codes As DataTable = data.Tables("ReadCodes")
+                    Dim started As DataRow = codes.Select("PatientKey = 'P501' AND ReadCode = '66P5.'").Single
+                    Dim older As DataRow = codes.NewRow
+                    older.ItemArray = started.ItemArray
+                    older("StartDate") = CDate(started("StartDate")).AddDays(-10)
+                    older("Value") = "Azathioprine"
+                    codes.Rows.Add(older)
+                    Dim elsewhere As DataRow = codes.NewRow
+                    elsewhere.ItemArray = started.ItemArray
+                    elsewhere("ReadCode") = "9bG5."
+                    elsewhere("StartDate") = CDate(started("StartDate")).AddYears(1)
+                    codes.Rows.Add(elsewhere)
+                    data.Tables("Scripts").Select("PatientKey = 'P501'").Single.Delete()
+                End Sub)
+            d.RunMonth(11)
+            Dim murray As TreeNode = AppDriver.Node(d.Tab("Near-Patient Testing"), "Murray")
+            Assert.Single(AppDriver.Nodes(murray.Nodes), Function(n) n.Text = "Prescription issued elsewhere")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MinorInjuryPassFailViewShowsDespiteABrokenRow()
         Using d As New AppDriver
             d.RunMonth(11)
