@@ -1275,7 +1275,8 @@ Public Class fv_GPPrescribingService
     Private Function DoDMDateAudit(ByVal RCtable As DataTable, ByVal pNode As TreeNode, ByVal query As String, ByVal SearchDate As DateTime, ByVal subject As String, ByVal UseReadCodeDesc As Boolean, ByVal AddNodeOnFail As Boolean, Optional ByVal BestPractice As Boolean = False) As AuditResult
         Dim Result As New AuditResult
 
-        Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC")
+        ' Entries dated after AuditEnd are left out, as for attendance and management.
+        Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC").Where(Function(r) CDate(r("StartDate")).Date <= SVToolMain.AuditEnd).ToArray
 
         Dim ImgIdx As SVToolMain.TreeIcon = 12
         Dim nodeForeColor As Color = Color.DarkGray
@@ -1352,16 +1353,16 @@ Public Class fv_GPPrescribingService
     End Function
 
     ''' <summary>
-    ''' This lists every matching code in the debug trail. The criterion passes if any row is on or
-    ''' after SearchDate. Rows come newest first, so if the newest fails, no older row can pass. The
-    ''' result fields and the Passed/Failed label come from the newest row only.
+    ''' This lists every matching code up to AuditEnd in the debug trail. The criterion passes if
+    ''' any row is on or after SearchDate. Rows come newest first, so if the newest fails, no older
+    ''' row can pass. The result fields and the Passed/Failed label come from the newest row only.
     ''' </summary>
     Private Function DebugDMDate(ByVal RCtable As DataTable, ByVal p As ServiceDebug.DebugPatient, ByVal query As String, ByVal SearchDate As DateTime, ByVal criteria As String, Optional ByVal IncludeExtension As Boolean = False) As AuditResult
         Dim Result As New AuditResult
         Dim dc As ServiceDebug.debugCriteria
         dc = p.newCriteria(criteria, query)
 
-        Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC")
+        Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC").Where(Function(r) CDate(r("StartDate")).Date <= SVToolMain.AuditEnd).ToArray
 
         Dim NodeExists As Boolean = False
         Dim pnode As TreeNode = Nothing

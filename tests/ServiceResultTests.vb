@@ -67,10 +67,11 @@ Public Class ServiceResultTests
                     Dim codes As DataTable = data.Tables("ReadCodes")
                     Dim attended As DataRow = codes.Select("PatientKey = 'P701' AND ReadCode = '9No5.'").Single
                     Dim later As Date = CDate(attended("StartDate")).AddDays(30)
-                    For Each code As String In {"9HC3.", "9k50."}
+                    For Each entry As String() In {({"P701", "9HC3."}), ({"P701", "9k50."}), ({"P702", "9G2.."})}
                         Dim row As DataRow = codes.NewRow
                         row.ItemArray = attended.ItemArray
-                        row("ReadCode") = code
+                        row("PatientKey") = entry(0)
+                        row("ReadCode") = entry(1)
                         row("StartDate") = later
                         codes.Rows.Add(row)
                     Next
@@ -79,6 +80,7 @@ Public Class ServiceResultTests
             d.RunMonth(11)
             Dim summary As String = AppDriver.Output(d.Tab("GP Prescribing Service"))
             Assert.Contains("Number of patients who completed the enhanced service this quarter: 0", summary)
+            Assert.Contains("SMR: 1 passed, 1 failed", summary)
             Assert.Contains("Management Plan: 2 passed, 0 failed", summary)
             Assert.Contains("Subs. Medication Prescribing: 1 passed, 1 failed", summary)
         End Using
