@@ -652,34 +652,34 @@ Public Class FVMain
 
         Select Case PatientInfo.ServiceName
             Case "Anti-Coagulation"
-                AntiCoag.DebugPatient(DirectCast(PatientInfo, EScroSVNew.Patient).PatientKey, RcData.Tables("Debug"))
+                AntiCoag.DebugPatient(PatientInfo.PatientKey, RcData.Tables("Debug"))
             Case "IUCD"
-                IUCD.DebugPatient(DirectCast(PatientInfo, EScroSVNew.Patient).PatientKey)
+                IUCD.DebugPatient(PatientInfo.PatientKey)
             Case "Minor Injury"
-                MinorInjury.DebugPatient(DirectCast(PatientInfo, EScroSVNew.Patient).PatientKey)
+                MinorInjury.DebugPatient(PatientInfo.PatientKey)
             Case "Minor Surgery"
-                MinorSurgery.DebugPatient(DirectCast(PatientInfo, EScroSVNew.Patient).PatientKey)
+                MinorSurgery.DebugPatient(PatientInfo.PatientKey)
             Case "Near-Patient Testing", "Near-Patient Testing - Initiation"
-                NPTesting.DebugPatient(DirectCast(PatientInfo, EScroSVNew.Patient).PatientKey)
+                NPTesting.DebugPatient(PatientInfo.PatientKey)
         End Select
     End Sub
 
     ''' <summary>
-    ''' Runs only for nodes whose Tag type name ends in "TreeInfo". The tag is then cast to Patient.
+    ''' Runs only for nodes whose Tag type name ends in "TreeInfo".
     ''' </summary>
     Public Overrides Sub forceClaim(ByVal ClaimNode As System.Windows.Forms.TreeNode)
-        Dim patientInfoNode As EScroSVNew.TreeInfo = Nothing
+        Dim patientInfo As EScroSVNew.TreeInfo = Nothing
         If Not ClaimNode.Tag Is Nothing Then
             If ClaimNode.Tag.GetType.ToString.EndsWith("TreeInfo") Then
-                patientInfoNode = ClaimNode.Tag
+                patientInfo = ClaimNode.Tag
             End If
         End If
-        If Not patientInfoNode Is Nothing Then
+        If Not patientInfo Is Nothing Then
             Dim Problems As String = ""
-            ' Child nodes drawn with image 13 become the criteria text, one per line. With none,
-            ' the claim node's own text is used.
+            ' Child nodes drawn with the fail icon become the criteria text, one per line. With
+            ' none, the claim node's own text is used.
             For Each childNode As TreeNode In ClaimNode.Nodes
-                If childNode.ImageIndex = 13 Then
+                If childNode.ImageIndex = TreeIcon.Fail Then
                     If Problems = "" Then
                         Problems = childNode.Text
                     Else
@@ -692,40 +692,40 @@ Public Class FVMain
             End If
             ' Only "Near-Patient Testing" nodes ask for extra details. Cancelling the dialog
             ' prints nothing.
-            If patientInfoNode.ServiceName = "Near-Patient Testing" Then
+            If patientInfo.ServiceName = "Near-Patient Testing" Then
 
-                Dim NewIF As New NPTForceClaimOptions(DirectCast(patientInfoNode, EScroSVNew.Patient).Surname, DirectCast(patientInfoNode, EScroSVNew.Patient).Forename, DirectCast(patientInfoNode, EScroSVNew.Patient).DateOfBirth)
-                If NewIF.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                Dim optionsDialog As New NPTForceClaimOptions(patientInfo.Surname, patientInfo.Forename, patientInfo.DateOfBirth)
+                If optionsDialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 End If
                 ' #1/1/1899# marks that no previous monitoring date was entered.
-                If Not NewIF.MonitoringDate2 = #1/1/1899# Then
+                If Not optionsDialog.MonitoringDate2 = #1/1/1899# Then
                     Problems &= vbCrLf & vbCrLf & "Additional information provided by claimant:" & vbCrLf & _
-                       "Patient is being prescribed " & NewIF.DrugName & vbCrLf & _
-                        NewIF.Prescribing & vbCrLf & _
-                        "Last monitoring on " & NewIF.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
-                        NewIF.MonitoringText & vbCrLf & _
-                        "Previous monitoring on " & NewIF.MonitoringDate2.ToString("dd/MM/yyyy") & " in " & _
-                        NewIF.MonitoringText2
+                       "Patient is being prescribed " & optionsDialog.DrugName & vbCrLf & _
+                        optionsDialog.Prescribing & vbCrLf & _
+                        "Last monitoring on " & optionsDialog.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
+                        optionsDialog.MonitoringText & vbCrLf & _
+                        "Previous monitoring on " & optionsDialog.MonitoringDate2.ToString("dd/MM/yyyy") & " in " & _
+                        optionsDialog.MonitoringText2
                 Else
                     Problems &= vbCrLf & vbCrLf & "Additional information provided by claimant:" & vbCrLf & _
-                       "Patient is being prescribed " & NewIF.DrugName & vbCrLf & _
-                        NewIF.Prescribing & vbCrLf & _
-                        "Last monitoring on " & NewIF.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
-                        NewIF.MonitoringText & vbCrLf & _
+                       "Patient is being prescribed " & optionsDialog.DrugName & vbCrLf & _
+                        optionsDialog.Prescribing & vbCrLf & _
+                        "Last monitoring on " & optionsDialog.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
+                        optionsDialog.MonitoringText & vbCrLf & _
                         "No other date of monitoring provided"
                 End If
             End If
 
 
-            Dim newFR As New EScroSVNew.Reports
-            Dim newCR As New fv_ForcedClaim
-            newFR.CrystalReportViewer1.ReportSource = newCR
-            newCR.ParameterFields("CHINumber").CurrentValues.AddValue(DirectCast(patientInfoNode, EScroSVNew.Patient).CHINumber)
-            newCR.ParameterFields("ServiceName").CurrentValues.AddValue(patientInfoNode.ServiceName)
-            newCR.ParameterFields("PracticeName").CurrentValues.AddValue(PracticeName)
-            newCR.ParameterFields("Criteria").CurrentValues.AddValue(Problems)
-            newFR.Show()
+            Dim reportForm As New EScroSVNew.Reports
+            Dim claimReport As New fv_ForcedClaim
+            reportForm.CrystalReportViewer1.ReportSource = claimReport
+            claimReport.ParameterFields("CHINumber").CurrentValues.AddValue(patientInfo.CHINumber)
+            claimReport.ParameterFields("ServiceName").CurrentValues.AddValue(patientInfo.ServiceName)
+            claimReport.ParameterFields("PracticeName").CurrentValues.AddValue(PracticeName)
+            claimReport.ParameterFields("Criteria").CurrentValues.AddValue(Problems)
+            reportForm.Show()
         End If
 
     End Sub
@@ -734,16 +734,16 @@ Public Class FVMain
     ''' Builds the same criteria text as forceClaim, so changes to either should be kept in step.
     ''' </summary>
     Public Overrides Sub EmailForceClaim(ByVal ClaimNode As System.Windows.Forms.TreeNode)
-        Dim patientInfoNode As EScroSVNew.TreeInfo = Nothing
+        Dim patientInfo As EScroSVNew.TreeInfo = Nothing
         If Not ClaimNode.Tag Is Nothing Then
             If ClaimNode.Tag.GetType.ToString.EndsWith("TreeInfo") Then
-                patientInfoNode = ClaimNode.Tag
+                patientInfo = ClaimNode.Tag
             End If
         End If
-        If patientInfoNode Is Nothing Then Exit Sub
+        If patientInfo Is Nothing Then Exit Sub
         Dim Problems As String = ""
         For Each childNode As TreeNode In ClaimNode.Nodes
-            If childNode.ImageIndex = 13 Then
+            If childNode.ImageIndex = TreeIcon.Fail Then
                 If Problems = "" Then
                     Problems = childNode.Text
                 Else
@@ -755,33 +755,33 @@ Public Class FVMain
         If Problems = "" Then
             Problems = ClaimNode.Text
         End If
-        If patientInfoNode.ServiceName = "Near-Patient Testing" Then
+        If patientInfo.ServiceName = "Near-Patient Testing" Then
 
-            Dim NewIF As New NPTForceClaimOptions(DirectCast(patientInfoNode, EScroSVNew.Patient).Surname, DirectCast(patientInfoNode, EScroSVNew.Patient).Forename, DirectCast(patientInfoNode, EScroSVNew.Patient).DateOfBirth)
-            If NewIF.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+            Dim optionsDialog As New NPTForceClaimOptions(patientInfo.Surname, patientInfo.Forename, patientInfo.DateOfBirth)
+            If optionsDialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
-            If Not NewIF.MonitoringDate2 = #1/1/1899# Then
+            If Not optionsDialog.MonitoringDate2 = #1/1/1899# Then
 
                 Problems &= vbCrLf & vbCrLf & "Additional information provided by claimant:" & vbCrLf & _
-                   "Patient is being prescribed " & NewIF.DrugName & vbCrLf & _
-                    NewIF.Prescribing & vbCrLf & _
-                    "Last monitoring on " & NewIF.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
-                    NewIF.MonitoringText & vbCrLf & _
-                    "Previous monitoring on " & NewIF.MonitoringDate2.ToString("dd/MM/yyyy") & " in " & _
-                    NewIF.MonitoringText2
+                   "Patient is being prescribed " & optionsDialog.DrugName & vbCrLf & _
+                    optionsDialog.Prescribing & vbCrLf & _
+                    "Last monitoring on " & optionsDialog.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
+                    optionsDialog.MonitoringText & vbCrLf & _
+                    "Previous monitoring on " & optionsDialog.MonitoringDate2.ToString("dd/MM/yyyy") & " in " & _
+                    optionsDialog.MonitoringText2
             Else
                 Problems &= vbCrLf & vbCrLf & "Additional information provided by claimant:" & vbCrLf & _
-                   "Patient is being prescribed " & NewIF.DrugName & vbCrLf & _
-                    NewIF.Prescribing & vbCrLf & _
-                    "Last monitoring on " & NewIF.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
-                    NewIF.MonitoringText & vbCrLf & _
+                   "Patient is being prescribed " & optionsDialog.DrugName & vbCrLf & _
+                    optionsDialog.Prescribing & vbCrLf & _
+                    "Last monitoring on " & optionsDialog.MonitoringDate.ToString("dd/MM/yyyy") & " in " & _
+                    optionsDialog.MonitoringText & vbCrLf & _
                     "No other date of monitoring provided"
             End If
         End If
 
-        Dim newFC As New EScroSVNew.EmailForceClaim(patientInfoNode.ServiceName, DirectCast(patientInfoNode, EScroSVNew.Patient).CHINumber, Problems)
-        newFC.Show()
+        Dim emailForm As New EScroSVNew.EmailForceClaim(patientInfo.ServiceName, patientInfo.CHINumber, Problems)
+        emailForm.Show()
     End Sub
 
     Public Overrides Sub exportSubmissionFile()
@@ -918,8 +918,8 @@ Public Class FVMain
     Public Function SubmissionXML() As String
         Dim SubmissionFile As String = ""
 
-        Dim FittingCheckCount As Integer = 0
-        Dim CheckCount As Integer = 0
+        Dim FittingCount As Integer = 0
+        Dim AnnualCheckCount As Integer = 0
         Dim SixWeekCount As Integer = 0
         Dim MinorInjuryCount As Integer = 0
         Dim IUCDRemovalCount As Integer = 0
@@ -929,15 +929,14 @@ Public Class FVMain
         Dim IncisionCount As Integer = 0
         Dim ExcisionCount As Integer = 0
         Dim RingPessaryCount As Integer = 0
-        Dim AntiCoag As Integer = 0
+        Dim AntiCoagCount As Integer = 0
         Dim GPPSCount As Integer = 0
         Dim NPTestingCount As Integer = 0
         Dim NPTestingAACount As Integer = 0
         Dim NPTestingImmCount As Integer = 0
 
         ' Each row of RcData.Submit is classified by the prefix and wording of its Service text,
-        ' so the counts depend on the exact wording the services put in that column. Inside this
-        ' function AntiCoag names the local count, not the service field.
+        ' so the counts depend on the exact wording the services put in that column.
         For Each Rw As DataRow In RcData.Submit.Rows
             Dim Service As String = Rw("Service")
             Dim Amount As Double = Rw("TotalAmount")
@@ -945,13 +944,13 @@ Public Class FVMain
             ' fitting, so a new IUCD row type lands in IUCD_Fittings unless it is added here.
             If Service.StartsWith("IUCD") Then
                 If Service.Contains("Annual Check") Then
-                    CheckCount += 1
+                    AnnualCheckCount += 1
                 ElseIf Service.Contains("Removal") Then
                     IUCDRemovalCount += 1
                 ElseIf Service.Contains("6 Week Check") Then
                     SixWeekCount += 1
                 Else
-                    FittingCheckCount += 1
+                    FittingCount += 1
                 End If
             End If
             ' A Contraceptive row without "Insertion" is always counted as a removal.
@@ -991,7 +990,7 @@ Public Class FVMain
                 GPPSCount += 1
             End If
             If Service.StartsWith("Anti-Coag") Then
-                AntiCoag += 1
+                AntiCoagCount += 1
             End If
         Next
 
@@ -1116,11 +1115,11 @@ Public Class FVMain
                 textWriter.WriteEndElement()
 
                 textWriter.WriteStartElement("IUCD_Fittings")
-                textWriter.WriteString(FittingCheckCount)
+                textWriter.WriteString(FittingCount)
                 textWriter.WriteEndElement()
 
                 textWriter.WriteStartElement("IUCD_Checks")
-                textWriter.WriteString(CheckCount)
+                textWriter.WriteString(AnnualCheckCount)
                 textWriter.WriteEndElement()
 
                 textWriter.WriteStartElement("IUCD_Removals")
@@ -1136,7 +1135,7 @@ Public Class FVMain
                 textWriter.WriteEndElement()
 
                 textWriter.WriteStartElement("AntiCoag_Claims")
-                textWriter.WriteString(AntiCoag)
+                textWriter.WriteString(AntiCoagCount)
                 textWriter.WriteEndElement()
 
                 textWriter.WriteEndElement()
@@ -1190,14 +1189,14 @@ Public Class FVMain
     ''' hand.
     ''' </summary>
     Public Overrides Sub menuPrintBlankClaim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim newFR As New EScroSVNew.Reports
-        Dim newCR As New fv_ForcedClaim
-        newFR.CrystalReportViewer1.ReportSource = newCR
-        newCR.ParameterFields("CHInumber").CurrentValues.AddValue("")
-        newCR.ParameterFields("ServiceName").CurrentValues.AddValue("")
-        newCR.ParameterFields("PracticeName").CurrentValues.AddValue("")
-        newCR.ParameterFields("Criteria").CurrentValues.AddValue("")
-        newFR.Show()
+        Dim reportForm As New EScroSVNew.Reports
+        Dim claimReport As New fv_ForcedClaim
+        reportForm.CrystalReportViewer1.ReportSource = claimReport
+        claimReport.ParameterFields("CHInumber").CurrentValues.AddValue("")
+        claimReport.ParameterFields("ServiceName").CurrentValues.AddValue("")
+        claimReport.ParameterFields("PracticeName").CurrentValues.AddValue("")
+        claimReport.ParameterFields("Criteria").CurrentValues.AddValue("")
+        reportForm.Show()
     End Sub
 
     ''' <summary>
