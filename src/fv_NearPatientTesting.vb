@@ -64,8 +64,8 @@ Public Class fv_NearPatientTesting
     ''' </summary>
     Const ImmPayment As Decimal = 7.99
     Const AAPayment As Decimal = 6.25
-    Private ImmClaimMonths As Integer = 0
-    Private AAClaimMonths As Integer = 0
+    Private ImmClaimCount As Integer = 0
+    Private AAClaimCount As Integer = 0
     Private AuditState As Boolean
     Private NPDebug As New ServiceDebug("Near-Patient Testing")
     Private Tab As ServiceTab
@@ -178,22 +178,22 @@ Public Class fv_NearPatientTesting
                             ActivitySubNode.Text = "This patient has been on this treatment for over " & YearsActive
                             treatmentInfo.ToolTipText = "This patient has been on this treatment for over " & YearsActive & "." & vbNewLine & "If this patient is not stable you are required to force this claim."
                             ActivitySubNode.ForeColor = Color.Red
-                            ActivitySubNode.ImageIndex = 13
-                            ActivitySubNode.SelectedImageIndex = 13
+                            ActivitySubNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                            ActivitySubNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                             ActivitySubNode.Tag = treatmentInfo.Clone
                             treatmentNode.Nodes.Add(ActivitySubNode)
                         End If
                         If t.currentPass Then
                             treatmentNode.ForeColor = Color.DarkGreen
-                            treatmentNode.ImageIndex = 12
-                            treatmentNode.SelectedImageIndex = 12
+                            treatmentNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                            treatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                         Else
                             treatmentNode.ForeColor = Color.Red
                             ' Every failing treatment that matches the Active filter adds to
                             ' FailedCycles, whether it is open or closed.
                             FailedCycles += 1
-                            treatmentNode.ImageIndex = 13
-                            treatmentNode.SelectedImageIndex = 13
+                            treatmentNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                            treatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                             treatmentInfo.AllowForceClaim = True
                         End If
                         If t.monthsPassed > 0 Then
@@ -210,8 +210,8 @@ Public Class fv_NearPatientTesting
 
                         Dim initNode As TreeNode = treatmentNode.Nodes.Add(t.StartDate.ToShortDateString & " - High risk treatment started")
                         initNode.ForeColor = Color.DarkGreen
-                        initNode.ImageIndex = 12
-                        initNode.SelectedImageIndex = 12
+                        initNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                        initNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                         initNode.Tag = treatmentInfo.Clone
                         ' These nodes are the treatment's own instances rather than clones, so
                         ' every tree built from the same treatment shares them. An empty text
@@ -257,8 +257,8 @@ Public Class fv_NearPatientTesting
                     Dim unspecTreatmentInfo As TreeInfo = info.Clone
                     unspecifiedTreatmentNode.Tag = unspecTreatmentInfo
                     unspecifiedTreatmentNode.Text = t.StartDate.ToString("dd/MM/yyyy") & " - Other drug"
-                    unspecifiedTreatmentNode.ImageIndex = 13
-                    unspecifiedTreatmentNode.SelectedImageIndex = 13
+                    unspecifiedTreatmentNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                    unspecifiedTreatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                     unspecifiedTreatmentNode.ForeColor = Color.Red
                     unspecTreatmentInfo.AllowForceClaim = True
                     unspecTreatmentInfo.ToolTipTitle = "High risk treatment started"
@@ -295,9 +295,9 @@ Public Class fv_NearPatientTesting
             info.ToolTipTitle = p_surname & ", " & p_forename
             patientNode.ForeColor = Color.BlueViolet
             If treatments.Count = 0 Then
-                Dim unspecifiedTreatmentNode As TreeNode = patientNode.Nodes.Add("No current high risk treatment")
+                Dim noTreatmentNode As TreeNode = patientNode.Nodes.Add("No current high risk treatment")
                 Dim treatmentInfo As TreeInfo = info.Clone
-                unspecifiedTreatmentNode.Tag = treatmentInfo
+                noTreatmentNode.Tag = treatmentInfo
                 treatmentInfo.AllowForceClaim = True
                 treatmentInfo.ToolTipTitle = "High risk treatment started"
                 treatmentInfo.ToolTipText = "No current entry for high risk treatment started." & vbNewLine & vbNewLine & _
@@ -308,9 +308,9 @@ Public Class fv_NearPatientTesting
                                             "enhanced service was commenced." & vbNewLine & vbNewLine & _
                                             "If the patient has completed the high risk treatment, enhanced service" & vbNewLine & _
                                             "complete should be recorded on the date high risk treatment stopped."
-                unspecifiedTreatmentNode.ForeColor = Color.Red
-                unspecifiedTreatmentNode.ImageIndex = 13
-                unspecifiedTreatmentNode.SelectedImageIndex = 13
+                noTreatmentNode.ForeColor = Color.Red
+                noTreatmentNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                noTreatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
             End If
             Return patientNode
         End Function
@@ -380,19 +380,19 @@ Public Class fv_NearPatientTesting
                                 ' An unspecified treatment also lets the patient node itself force
                                 ' a claim.
                                 info.AllowForceClaim = True
-                                treatmentNode.ImageIndex = 13
-                                treatmentNode.SelectedImageIndex = 13
+                                treatmentNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                treatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                 treatmentNode.ForeColor = Color.Red
                                 FailedCycles += 1
                             Else
                                 If t.Active Then
                                     If t.currentPass Then
-                                        treatmentNode.ImageIndex = 12
-                                        treatmentNode.SelectedImageIndex = 12
+                                        treatmentNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                                        treatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                                         treatmentNode.ForeColor = Color.DarkGreen
                                     Else
-                                        treatmentNode.ImageIndex = 13
-                                        treatmentNode.SelectedImageIndex = 13
+                                        treatmentNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                        treatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                         treatmentNode.ForeColor = Color.Red
                                     End If
                                 Else
@@ -410,8 +410,8 @@ Public Class fv_NearPatientTesting
                                     ActivitySubNode.Text = "This patient has been on this treatment for over " & YearsActive
                                     treatmentInfo.ToolTipText = "This patient has been on this treatment for over " & YearsActive & "." & vbNewLine & "If this patient is not stable you are required to force this claim."
                                     ActivitySubNode.ForeColor = Color.Red
-                                    ActivitySubNode.ImageIndex = 13
-                                    ActivitySubNode.SelectedImageIndex = 13
+                                    ActivitySubNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                    ActivitySubNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                     ActivitySubNode.Tag = treatmentInfo.Clone
                                     treatmentNode.Nodes.Add(ActivitySubNode)
                                 End If
@@ -429,8 +429,8 @@ Public Class fv_NearPatientTesting
 
                                 Dim initNode As TreeNode = treatmentNode.Nodes.Add(t.StartDate.ToShortDateString & " - High risk treatment started")
                                 initNode.ForeColor = Color.DarkGreen
-                                initNode.ImageIndex = 12
-                                initNode.SelectedImageIndex = 12
+                                initNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                                initNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                                 initNode.Tag = treatmentInfo.Clone
                                 If t.scriptNode.Text <> "" Then treatmentNode.Nodes.Add(t.scriptNode)
                                 If t.monitoringNode.Text <> "" Then treatmentNode.Nodes.Add(t.monitoringNode)
@@ -469,8 +469,8 @@ Public Class fv_NearPatientTesting
                    "If the patient has completed high risk treatment they should be recorded as Enhanced service complete when" & _
                    vbNewLine & "they last had high risk treatment stopped."
                 noActiveTreatmentNode.ForeColor = Color.Red
-                noActiveTreatmentNode.ImageIndex = 13
-                noActiveTreatmentNode.SelectedImageIndex = 13
+                noActiveTreatmentNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                noActiveTreatmentNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
 
             End If
             If FailedCycles > 0 Then info.ToolTipText = "One or more cycles of treatment have failed to generate a claim." & vbNewLine & "To force a claim please select the relevant cycle of treatment."
@@ -733,10 +733,10 @@ Public Class fv_NearPatientTesting
             ''' </summary>
             Public ReadOnly Property Active() As Boolean
                 Get
-                    Dim auditStartMonth As New Date(SVToolMain.AuditEnd.Year, SVToolMain.AuditEnd.Month, 1)
+                    Dim auditEndMonth As New Date(SVToolMain.AuditEnd.Year, SVToolMain.AuditEnd.Month, 1)
                     Select Case DrugName
                         Case "Sulfasalazine"
-                            If StartDate.AddYears(1) < auditStartMonth Then Return False
+                            If StartDate.AddYears(1) < auditEndMonth Then Return False
                             Return True
                         Case Else
                             Return True
@@ -983,15 +983,15 @@ Public Class fv_NearPatientTesting
             months.Add(New Date(Month.Year, Month.Month, 1))
             Month = Month.AddMonths(1)
         End While
-        'Find full start of quarter which includes audit end date
-        Dim quarterEnd As New Date(SVToolMain.AuditEnd.Year, SVToolMain.AuditEnd.Month, _
+        'Find the end of the audit month
+        Dim auditMonthEnd As New Date(SVToolMain.AuditEnd.Year, SVToolMain.AuditEnd.Month, _
                                    Date.DaysInMonth(SVToolMain.AuditEnd.Year, SVToolMain.AuditEnd.Month))
         'The loop begins at start of quarter to find current actives
-        Dim auditStartMonth As Date
-        ' quarterEnd is the last day of AuditEnd's month, and this is the first day of that same
+        Dim auditEndMonth As Date
+        ' auditMonthEnd is the last day of AuditEnd's month, and this is the first day of that same
         ' month. Example: AuditEnd 15/03/2014 gives 31/03/2014 and 01/03/2014.
-        auditStartMonth = New Date(quarterEnd.Year, SVToolMain.AuditEnd.Month, 1)
-        Dim sixMonthsStart As Date = auditStartMonth.AddDays(-31)
+        auditEndMonth = New Date(auditMonthEnd.Year, SVToolMain.AuditEnd.Month, 1)
+        Dim sixMonthsStart As Date = auditEndMonth.AddDays(-31)
 
         SVToolMain.SetStatusText("Populating Near Patient Testing Table")
         'Fill table of patients having the readcodes as specified by ControlledDrugs
@@ -1028,12 +1028,11 @@ Public Class fv_NearPatientTesting
                     Dim patientInfo As New TreeInfo(d_surname, d_forename, dateofbirth, chinumber, patientKey, "Near-Patient Testing")
                     patientInfo.AllowDebug = True
                     Dim CompleteDate As Date = Nothing
-                    ' lastScript, lastMonitoring and lastECG belong to the patient, not to the
+                    ' lastScript and lastMonitoring belong to the patient, not to the
                     ' treatment. Each treatment's result row takes whatever value they hold at
                     ' that point, or Date's default value if they were never assigned.
                     Dim lastScript As Date
                     Dim lastMonitoring As Date
-                    Dim lastECG As Date
 
                     SVToolMain.SetStatusText("Near-Patient Testing: Auditing " & d_surname & ", " & d_forename)
 
@@ -1103,10 +1102,10 @@ Public Class fv_NearPatientTesting
                             Dim nextRow As String = ""
                             Dim invalidInit As String = ""
                             ' This code produces a list of HighRiskTreatments sorted by init start date
-                            For Each ecgRCrow As RCData.ReadcodesRow In highriskInit
-                                Dim initDate As Date = ecgRCrow.StartDate.Date
+                            For Each initRow As RCData.ReadcodesRow In highriskInit
+                                Dim initDate As Date = initRow.StartDate.Date
                                 Dim initDrug As String
-                                initDrug = CleanDrugName(ecgRCrow.Item("Value"))
+                                initDrug = CleanDrugName(initRow.Item("Value"))
                                 Dim foundStop As Boolean = False
                                 drugtype = NPpatient.HighRiskTreatment.GetDrugType(initDrug)
                                 ' Amiodarone starts are treated as already stopped, so they never
@@ -1124,15 +1123,15 @@ Public Class fv_NearPatientTesting
                                             ' dropped completely. It still counts as found, so it
                                             ' is not treated as open either.
                                             If stopDate > SVToolMain.AuditStart Then
-                                                patient.addTreatment(initDrug, ecgRCrow.Readcode, initDate, stopDate, ecgRCrow.Value)
+                                                patient.addTreatment(initDrug, initRow.Readcode, initDate, stopDate, initRow.Value)
                                             End If
                                             If drugtype = 1 And initDate < patient.CurrentInitDate Then
                                                 Dim candidateInit As New NPpatient.HighRiskTreatment
                                                 candidateInit.DrugName = initDrug
-                                                candidateInit.ReadCode = ecgRCrow.Readcode
-                                                candidateInit.StartDate = ecgRCrow.StartDate.Date
+                                                candidateInit.ReadCode = initRow.Readcode
+                                                candidateInit.StartDate = initRow.StartDate.Date
                                                 candidateInit.EndDate = stopDate
-                                                candidateInit.extension = ecgRCrow.Value
+                                                candidateInit.extension = initRow.Value
                                                 highriskList.Add(candidateInit)
                                             End If
                                             foundStop = True
@@ -1141,64 +1140,64 @@ Public Class fv_NearPatientTesting
                                     Next
                                 End If
                                 If Not foundStop Then
-                                    Dim bInit As Boolean = False
+                                    Dim isDuplicate As Boolean = False
                                     Select Case initDrug
                                         Case "Amisulpride"
-                                            If latestDrug.Amisulpride Then bInit = True Else latestDrug.Amisulpride = True
+                                            If latestDrug.Amisulpride Then isDuplicate = True Else latestDrug.Amisulpride = True
                                         Case "Aripiprazole"
-                                            If latestDrug.Aripiprazole Then bInit = True Else latestDrug.Aripiprazole = True
+                                            If latestDrug.Aripiprazole Then isDuplicate = True Else latestDrug.Aripiprazole = True
                                         Case "Olanzapine"
-                                            If latestDrug.Olanzapine Then bInit = True Else latestDrug.Olanzapine = True
+                                            If latestDrug.Olanzapine Then isDuplicate = True Else latestDrug.Olanzapine = True
                                         Case "Quetiapine"
-                                            If latestDrug.Quetiapine Then bInit = True Else latestDrug.Quetiapine = True
+                                            If latestDrug.Quetiapine Then isDuplicate = True Else latestDrug.Quetiapine = True
                                         Case "Risperidone"
-                                            If latestDrug.Risperidone Then bInit = True Else latestDrug.Risperidone = True
+                                            If latestDrug.Risperidone Then isDuplicate = True Else latestDrug.Risperidone = True
                                         Case "Paliperidone"
-                                            If latestDrug.Paliperidone Then bInit = True Else latestDrug.Paliperidone = True
+                                            If latestDrug.Paliperidone Then isDuplicate = True Else latestDrug.Paliperidone = True
                                         Case "Azathioprine"
-                                            If latestDrug.Azathioprine Then bInit = True Else latestDrug.Azathioprine = True
+                                            If latestDrug.Azathioprine Then isDuplicate = True Else latestDrug.Azathioprine = True
                                         Case "Auranofin"
-                                            If latestDrug.Auranofin Then bInit = True Else latestDrug.Auranofin = True
+                                            If latestDrug.Auranofin Then isDuplicate = True Else latestDrug.Auranofin = True
                                         Case "Cyclophosphamide"
-                                            If latestDrug.Cyclophosphamide Then bInit = True Else latestDrug.Cyclophosphamide = True
+                                            If latestDrug.Cyclophosphamide Then isDuplicate = True Else latestDrug.Cyclophosphamide = True
                                         Case "Leflunomide"
-                                            If latestDrug.Leflunomide Then bInit = True Else latestDrug.Leflunomide = True
+                                            If latestDrug.Leflunomide Then isDuplicate = True Else latestDrug.Leflunomide = True
                                         Case "Methotrexate"
-                                            If latestDrug.Methotrexate Then bInit = True Else latestDrug.Methotrexate = True
+                                            If latestDrug.Methotrexate Then isDuplicate = True Else latestDrug.Methotrexate = True
                                         Case "Penicillamine"
-                                            If latestDrug.Penicillamine Then bInit = True Else latestDrug.Penicillamine = True
+                                            If latestDrug.Penicillamine Then isDuplicate = True Else latestDrug.Penicillamine = True
                                         Case "Sodium aurothiomalate"
-                                            If latestDrug.SodiumAurothiomalate Then bInit = True Else latestDrug.SodiumAurothiomalate = True
+                                            If latestDrug.SodiumAurothiomalate Then isDuplicate = True Else latestDrug.SodiumAurothiomalate = True
                                         Case "Sulfasalazine"
-                                            If latestDrug.Sulfasalazine Then bInit = True Else latestDrug.Sulfasalazine = True
+                                            If latestDrug.Sulfasalazine Then isDuplicate = True Else latestDrug.Sulfasalazine = True
                                         Case "Tacrolimus"
-                                            If latestDrug.Tacrolimus Then bInit = True Else latestDrug.Tacrolimus = True
+                                            If latestDrug.Tacrolimus Then isDuplicate = True Else latestDrug.Tacrolimus = True
                                         Case "Ciclosporin"
-                                            If latestDrug.Ciclosporin Then bInit = True Else latestDrug.Ciclosporin = True
+                                            If latestDrug.Ciclosporin Then isDuplicate = True Else latestDrug.Ciclosporin = True
                                         Case "Mycophenolate"
-                                            If latestDrug.Mycophenolate Then bInit = True Else latestDrug.Mycophenolate = True
+                                            If latestDrug.Mycophenolate Then isDuplicate = True Else latestDrug.Mycophenolate = True
                                         Case "Mercaptopurine"
-                                            If latestDrug.Mercaptopurine Then bInit = True Else latestDrug.Mercaptopurine = True
+                                            If latestDrug.Mercaptopurine Then isDuplicate = True Else latestDrug.Mercaptopurine = True
                                         Case "Hydroxycarbamide"
-                                            If latestDrug.Hydroxycarbamide Then bInit = True Else latestDrug.Hydroxycarbamide = True
+                                            If latestDrug.Hydroxycarbamide Then isDuplicate = True Else latestDrug.Hydroxycarbamide = True
                                         Case "Dapsone"
-                                            If latestDrug.Dapsone Then bInit = True Else latestDrug.Dapsone = True
+                                            If latestDrug.Dapsone Then isDuplicate = True Else latestDrug.Dapsone = True
                                         Case "Acitretin"
-                                            If latestDrug.Acitretin Then bInit = True Else latestDrug.Acitretin = True
+                                            If latestDrug.Acitretin Then isDuplicate = True Else latestDrug.Acitretin = True
                                         ' All unrecognised names share a single flag, so a patient
                                         ' gets at most one open unspecified treatment.
                                         Case Else
-                                            If latestDrug.Unspecified Then bInit = True Else latestDrug.Unspecified = True
+                                            If latestDrug.Unspecified Then isDuplicate = True Else latestDrug.Unspecified = True
                                     End Select
                                     ' Only the newest open start of each drug becomes a treatment.
                                     ' Older open starts of the same drug are skipped.
-                                    If Not bInit Then patient.addTreatment(initDrug, ecgRCrow.Readcode, initDate, Nothing, ecgRCrow.Item("Value"))
+                                    If Not isDuplicate Then patient.addTreatment(initDrug, initRow.Readcode, initDate, Nothing, initRow.Item("Value"))
                                     If drugtype = 1 Then
                                         Dim candidateInit As New NPpatient.HighRiskTreatment
                                         candidateInit.DrugName = initDrug
-                                        candidateInit.ReadCode = ecgRCrow.Readcode
-                                        candidateInit.StartDate = ecgRCrow.StartDate.Date
-                                        candidateInit.extension = ecgRCrow.Value
+                                        candidateInit.ReadCode = initRow.Readcode
+                                        candidateInit.StartDate = initRow.StartDate.Date
+                                        candidateInit.extension = initRow.Value
                                         highriskList.Add(candidateInit)
                                     End If
                                 End If
@@ -1220,9 +1219,9 @@ Public Class fv_NearPatientTesting
                                 Dim treatmentStop As Date
                                 If treatment.EndDate = Nothing Then treatmentStop = SVToolMain.AuditEnd Else treatmentStop = treatment.EndDate
                                 ' ScriptDays is negative, so adding it gives the start of the
-                                ' current script window. Example: quarterEnd 31/03/2014 with -92
+                                ' current script window. Example: auditMonthEnd 31/03/2014 with -92
                                 ' gives 29/12/2013; Methotrexate's -366 gives 30/03/2013.
-                                Dim scriptExpiry As Date = quarterEnd.AddDays(treatment.ScriptDays)
+                                Dim scriptExpiry As Date = auditMonthEnd.AddDays(treatment.ScriptDays)
 
                                 ' Prescriptions issued elsewhere
                                 Dim dr As DataRow() = patientCodes.Select(ReadCodes.GetWhere("Exclude"), "StartDate ASC")
@@ -1264,9 +1263,9 @@ Public Class fv_NearPatientTesting
                                         patientRow.Item("Group") = "Other Drug or Drug not specified"
                                         counts.Incriment("Unspecified")
                                 End Select
-                                ' MonitoringDays is negative as well. Example: quarterEnd
+                                ' MonitoringDays is negative as well. Example: auditMonthEnd
                                 ' 31/03/2014 with -184 gives 28/09/2013.
-                                Dim monitoringExpiry As Date = quarterEnd.AddDays(treatment.MonitoringDays)
+                                Dim monitoringExpiry As Date = auditMonthEnd.AddDays(treatment.MonitoringDays)
                                 Dim scriptRows As DataRow() = Nothing
                                 Dim monthsPassed As Integer = 0
                                 Dim monthsFailed As Integer = 0
@@ -1280,8 +1279,8 @@ Public Class fv_NearPatientTesting
                                         If excluded Then
                                             treatment.scriptNode.Text = "Prescription issued elsewhere"
                                             treatment.scriptNode.ForeColor = Color.DarkGreen
-                                            treatment.scriptNode.ImageIndex = 12
-                                            treatment.scriptNode.SelectedImageIndex = 12
+                                            treatment.scriptNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                                            treatment.scriptNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                                             scriptInfo.ToolTipText = "Prescription issued elsewhere"
                                             passScript = True
                                             ' An exclusion stands in for a script, and its date is
@@ -1300,8 +1299,8 @@ Public Class fv_NearPatientTesting
                                                 If dateIssued >= scriptExpiry And dateIssued <= treatmentStop Then
                                                     treatment.scriptNode.Text = dateIssued.ToString("dd/MM/yyyy") & " - Active script found"
                                                     treatment.scriptNode.ForeColor = Color.DarkGreen
-                                                    treatment.scriptNode.ImageIndex = 12
-                                                    treatment.scriptNode.SelectedImageIndex = 12
+                                                    treatment.scriptNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                                                    treatment.scriptNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                                                     Dim bnfCode As String = R.Item("BNFcode")
                                                     Dim bnfText As String
                                                     ' A script without a BNF code carries a practice
@@ -1319,8 +1318,8 @@ Public Class fv_NearPatientTesting
                                                 End If
                                                 If dateIssued < scriptExpiry Then
                                                     treatment.scriptNode.Text = "No active script found since " & scriptExpiry.ToLongDateString
-                                                    treatment.scriptNode.ImageIndex = 13
-                                                    treatment.scriptNode.SelectedImageIndex = 13
+                                                    treatment.scriptNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                                    treatment.scriptNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                                     scriptInfo.ToolTipText = "Last active script on " & dateIssued.ToString("dd/MM/yyyy")
                                                     treatment.scriptNode.ForeColor = Color.Red
                                                     ' Fails are only written for active treatments. An
@@ -1338,16 +1337,16 @@ Public Class fv_NearPatientTesting
                                         If excluded Then
                                             treatment.scriptNode.Text = "Prescription issued elsewhere"
                                             treatment.scriptNode.ForeColor = Color.DarkGreen
-                                            treatment.scriptNode.ImageIndex = 12
-                                            treatment.scriptNode.SelectedImageIndex = 12
+                                            treatment.scriptNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                                            treatment.scriptNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                                             scriptInfo.ToolTipText = "Prescription issued elsewhere"
                                             passScript = True
                                             lastScript = excludeDate
                                             scriptsFound += 1
                                         Else
                                             treatment.scriptNode.Text = "No active script found since " & scriptExpiry.ToLongDateString
-                                            treatment.scriptNode.ImageIndex = 13
-                                            treatment.scriptNode.SelectedImageIndex = 13
+                                            treatment.scriptNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                            treatment.scriptNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                             scriptInfo.ToolTipText = "No scripts found"
                                             treatment.scriptNode.ForeColor = Color.Red
                                             If treatment.Active Then
@@ -1407,8 +1406,8 @@ Public Class fv_NearPatientTesting
                                             Dim monitorDate As Date = CDate(R.Item("StartDate")).Date
                                             If monitorDate >= monitoringExpiry And monitorDate <= treatmentStop Then
                                                 treatment.monitoringNode.Text = monitorDate.ToString("dd/MM/yyyy") & " - Monitoring recorded"
-                                                treatment.monitoringNode.ImageIndex = 12
-                                                treatment.monitoringNode.SelectedImageIndex = 12
+                                                treatment.monitoringNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                                                treatment.monitoringNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
                                                 treatment.monitoringNode.ForeColor = Color.DarkGreen
                                                 monitoringInfo.ToolTipText = "Read code: " & R.Item("Readcode")
                                                 passMonitoring = True
@@ -1417,8 +1416,8 @@ Public Class fv_NearPatientTesting
                                             End If
                                             If monitorDate < monitoringExpiry Then
                                                 treatment.monitoringNode.Text = "Monitoring not recorded since " & monitoringExpiry.ToLongDateString
-                                                treatment.monitoringNode.ImageIndex = 13
-                                                treatment.monitoringNode.SelectedImageIndex = 13
+                                                treatment.monitoringNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                                treatment.monitoringNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                                 monitoringInfo.ToolTipText = "Last recorded on " & monitorDate.ToString("dd/MM/yyyy")
                                                 treatment.monitoringNode.ForeColor = Color.Red
                                                 lastMonitoring = monitorDate
@@ -1460,8 +1459,8 @@ Public Class fv_NearPatientTesting
                                         End If
                                     Else
                                         treatment.monitoringNode.Text = "Monitoring not recorded since " & monitoringExpiry.ToLongDateString
-                                        treatment.monitoringNode.ImageIndex = 13
-                                        treatment.monitoringNode.SelectedImageIndex = 13
+                                        treatment.monitoringNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                                        treatment.monitoringNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
                                         monitoringInfo.ToolTipText = "Not recorded ever"
                                         treatment.monitoringNode.ForeColor = Color.Red
                                         If treatment.Active Then
@@ -1476,7 +1475,7 @@ Public Class fv_NearPatientTesting
                                     ' treatmentStop was set at the top of this treatment loop to
                                     ' EndDate or AuditEnd, so it is never Nothing here and
                                     ' lastMonth is always that date.
-                                    If treatmentStop = Nothing Then lastMonth = quarterEnd Else lastMonth = treatmentStop
+                                    If treatmentStop = Nothing Then lastMonth = auditMonthEnd Else lastMonth = treatmentStop
                                     For Each thisMonth As Date In months
                                         Dim monthEnd As New Date(thisMonth.Year, thisMonth.Month, Date.DaysInMonth(thisMonth.Year, thisMonth.Month))
                                         ' Both bounds are compared against the first of the month,
@@ -1567,7 +1566,7 @@ Public Class fv_NearPatientTesting
                                         Next
                                         claimedMonths += monthsPassed
                                     End If
-                                    ' currentPass uses the windows measured back from quarterEnd.
+                                    ' currentPass uses the windows measured back from auditMonthEnd.
                                     ' It is separate from the per-month results, so a treatment
                                     ' can have paid months without a current pass, and the
                                     ' reverse.
@@ -1727,10 +1726,9 @@ Public Class fv_NearPatientTesting
             Console.WriteLine("Near-Patient Testing patients audited in " & (Now - startTime).ToString)
             worker.ReportProgress(100)
             SVToolMain.SetStatusText("Near-Patient Testing: Audit complete!")
-            ' Both values take the count of currently passing active treatments of each type, not
-            ' a count of months.
-            AAClaimMonths = counts.GetCount("Pass Atypical Antipsychotics")
-            ImmClaimMonths = counts.GetCount("Pass Immunosuppressant")
+            ' Both values take the count of currently passing active treatments of each type.
+            AAClaimCount = counts.GetCount("Pass Atypical Antipsychotics")
+            ImmClaimCount = counts.GetCount("Pass Immunosuppressant")
             If SVToolMain.AuditDuration > 1 Then
                 output.AddSummary("Current claims", counts.GetCount("Current Pass"))
                 output.AddSummary("Total payment months", counts.GetCount("Pass Atypical Antipsychotics") + counts.GetCount("Pass Immunosuppressant"))
@@ -1753,23 +1751,23 @@ Public Class fv_NearPatientTesting
             output.AddSummary("Atypical Antipsychotics")
             output.AddSummary("Total treatments this period", counts.GetCount("Atypical Antipsychotics"))
             output.AddSummary("Number of claims", counts.GetCount("Pass Atypical Antipsychotics"))
-            Dim numpatients As Integer = 0
+            Dim numAAPatients As Integer = 0
             Dim numECGs As Integer = 0
             Dim numFBGs As Integer = 0
             Dim numIMMs As Integer = 0
             For Each p As NPpatient In patients
                 If p.HasAntipsychotic Then
-                    numpatients += 1
+                    numAAPatients += 1
                     If p.FBGinLastYear Then numFBGs += 1
                 End If
                 If p.HasImmunosuppressant Then
                     numIMMs += 1
                 End If
             Next
-            If numpatients > 0 Then
+            If numAAPatients > 0 Then
                 ' Dividing two Integers with / gives a Double, so this is a fraction. Example: 3
                 ' of 4 antipsychotic patients gives 0.75.
-                output.AddSummary("Percentage of patients who had a FBG in the last year", numFBGs / numpatients, 0D)
+                output.AddSummary("Percentage of patients who had a FBG in the last year", numFBGs / numAAPatients, 0D)
             End If
             output.AddSummary("Immunosuppressant Drugs")
             output.AddSummary("Total treatments this period", counts.GetCount("Immunosuppressant Drugs"))
@@ -1810,19 +1808,19 @@ Public Class fv_NearPatientTesting
         ' afterwards either way.
         AuditState = True
 
-        Return AAClaimMonths
+        Return AAClaimCount
     End Function
 
 
     Public ReadOnly Property AAClaims() As Integer
         Get
-            Return AAClaimMonths
+            Return AAClaimCount
         End Get
     End Property
 
     Public ReadOnly Property ImmClaims() As Integer
         Get
-            Return ImmClaimMonths
+            Return ImmClaimCount
         End Get
     End Property
 
@@ -1866,7 +1864,7 @@ Public Class fv_NearPatientTesting
                 Dim StopTreatmentDate As Date = Nothing
                 Dim result As String = ""
                 Dim active As Boolean = False
-                Dim latestStop As Date = CDate(row("StartDate")).Date
+                Dim startEnhancedService As Date = CDate(row("StartDate")).Date
                 Dim ReadCode As String = row("Readcode")
                 If IsDBNull(row("DateRemoved")) Then
                     CompleteDate = Nothing
@@ -1890,7 +1888,7 @@ Public Class fv_NearPatientTesting
                     Next
 
                     ' now see if we can create the patient for debugging
-                    Dim patientDebug As ServiceDebug.DebugPatient = NPDebug.addPatient(PatientKey, latestStop, ReadCode, StopTreatmentDate, result)
+                    Dim patientDebug As ServiceDebug.DebugPatient = NPDebug.addPatient(PatientKey, startEnhancedService, ReadCode, StopTreatmentDate, result)
                     If StopTreatmentDate = Nothing Then CompleteDate = SVToolMain.AuditEnd Else CompleteDate = StopTreatmentDate
 
                     Dim highriskInit As DataRow() = patientCodes.Select(ReadCodes.GetWhere("HighRisk"), "StartDate DESC")
@@ -1901,14 +1899,14 @@ Public Class fv_NearPatientTesting
 
                     Dim thisCriteria As ServiceDebug.debugCriteria = patientDebug.newCriteria("High risk treatment started", ReadCodes.GetWhere("HighRisk"))
                     If highriskInit.Length > 0 Then
-                        Dim ECGdrug As New DrugResult
+                        Dim latestDrug As New DrugResult
                         Dim AAInitFound As Boolean = False
 
-                        For Each ecgRCrow As EScroSVNew.RCData.ReadcodesRow In highriskInit
+                        For Each initRow As RCData.ReadcodesRow In highriskInit
                             Dim validInit As String = ""
                             Dim invalidInit As String = ""
-                            Dim initDate As Date = ecgRCrow.StartDate.Date
-                            Dim initDrug As String = CleanDrugName(ecgRCrow.Item("Value"))
+                            Dim initDate As Date = initRow.StartDate.Date
+                            Dim initDrug As String = CleanDrugName(initRow.Item("Value"))
                             Dim highriskDrugType As Integer = NPpatient.HighRiskTreatment.GetDrugType(initDrug)
                             Dim FoundStop As Boolean = False
                             If highriskDrugType = 3 Then
@@ -1935,13 +1933,13 @@ Public Class fv_NearPatientTesting
                                                 validInit = "Treatment stopped before Audit start. Drug: " & initDrug & ", " & "Stopped on " & stopDate.ToShortDateString
 
                                             End If
-                                            Dim candidateInit2 As New NPpatient.HighRiskTreatment
-                                            candidateInit2.DrugName = initDrug
-                                            candidateInit2.ReadCode = ecgRCrow.Readcode
-                                            candidateInit2.StartDate = ecgRCrow.StartDate.Date
-                                            candidateInit2.EndDate = stopDate
-                                            candidateInit2.extension = ecgRCrow.Value
-                                            NPActiveList.Add(candidateInit2)
+                                            Dim activeInit As New NPpatient.HighRiskTreatment
+                                            activeInit.DrugName = initDrug
+                                            activeInit.ReadCode = initRow.Readcode
+                                            activeInit.StartDate = initRow.StartDate.Date
+                                            activeInit.EndDate = stopDate
+                                            activeInit.extension = initRow.Value
+                                            NPActiveList.Add(activeInit)
                                             FoundStop = True
                                         End If
                                     Next
@@ -1958,56 +1956,56 @@ Public Class fv_NearPatientTesting
                             End If
                             If Not FoundStop Then
                                 thisCriteria.passed = True
-                                Dim bInit As Boolean = False
+                                Dim isDuplicate As Boolean = False
                                 Select Case initDrug
                                     Case "Amisulpride"
-                                        If ECGdrug.Amisulpride Then bInit = True Else ECGdrug.Amisulpride = True
+                                        If latestDrug.Amisulpride Then isDuplicate = True Else latestDrug.Amisulpride = True
                                     Case "Aripiprazole"
-                                        If ECGdrug.Aripiprazole Then bInit = True Else ECGdrug.Aripiprazole = True
+                                        If latestDrug.Aripiprazole Then isDuplicate = True Else latestDrug.Aripiprazole = True
                                     Case "Olanzapine"
-                                        If ECGdrug.Olanzapine Then bInit = True Else ECGdrug.Olanzapine = True
+                                        If latestDrug.Olanzapine Then isDuplicate = True Else latestDrug.Olanzapine = True
                                     Case "Quetiapine"
-                                        If ECGdrug.Quetiapine Then bInit = True Else ECGdrug.Quetiapine = True
+                                        If latestDrug.Quetiapine Then isDuplicate = True Else latestDrug.Quetiapine = True
                                     Case "Risperidone"
-                                        If ECGdrug.Risperidone Then bInit = True Else ECGdrug.Risperidone = True
+                                        If latestDrug.Risperidone Then isDuplicate = True Else latestDrug.Risperidone = True
                                     Case "Paliperidone"
-                                        If ECGdrug.Paliperidone Then bInit = True Else ECGdrug.Paliperidone = True
+                                        If latestDrug.Paliperidone Then isDuplicate = True Else latestDrug.Paliperidone = True
                                     Case "Azathioprine"
-                                        If ECGdrug.Azathioprine Then bInit = True Else ECGdrug.Azathioprine = True
+                                        If latestDrug.Azathioprine Then isDuplicate = True Else latestDrug.Azathioprine = True
                                     Case "Auranofin"
-                                        If ECGdrug.Auranofin Then bInit = True Else ECGdrug.Auranofin = True
+                                        If latestDrug.Auranofin Then isDuplicate = True Else latestDrug.Auranofin = True
                                     Case "Cyclophosphamide"
-                                        If ECGdrug.Cyclophosphamide Then bInit = True Else ECGdrug.Cyclophosphamide = True
+                                        If latestDrug.Cyclophosphamide Then isDuplicate = True Else latestDrug.Cyclophosphamide = True
                                     Case "Leflunomide"
-                                        If ECGdrug.Leflunomide Then bInit = True Else ECGdrug.Leflunomide = True
+                                        If latestDrug.Leflunomide Then isDuplicate = True Else latestDrug.Leflunomide = True
                                     Case "Methotrexate"
-                                        If ECGdrug.Methotrexate Then bInit = True Else ECGdrug.Methotrexate = True
+                                        If latestDrug.Methotrexate Then isDuplicate = True Else latestDrug.Methotrexate = True
                                     Case "Penicillamine"
-                                        If ECGdrug.Penicillamine Then bInit = True Else ECGdrug.Penicillamine = True
+                                        If latestDrug.Penicillamine Then isDuplicate = True Else latestDrug.Penicillamine = True
                                     Case "Sodium aurothiomalate"
-                                        If ECGdrug.SodiumAurothiomalate Then bInit = True Else ECGdrug.SodiumAurothiomalate = True
+                                        If latestDrug.SodiumAurothiomalate Then isDuplicate = True Else latestDrug.SodiumAurothiomalate = True
                                     Case "Sulfasalazine"
-                                        If ECGdrug.Sulfasalazine Then bInit = True Else ECGdrug.Sulfasalazine = True
+                                        If latestDrug.Sulfasalazine Then isDuplicate = True Else latestDrug.Sulfasalazine = True
                                     Case "Tacrolimus"
-                                        If ECGdrug.Tacrolimus Then bInit = True Else ECGdrug.Tacrolimus = True
+                                        If latestDrug.Tacrolimus Then isDuplicate = True Else latestDrug.Tacrolimus = True
                                     Case "Ciclosporin"
-                                        If ECGdrug.Ciclosporin Then bInit = True Else ECGdrug.Ciclosporin = True
+                                        If latestDrug.Ciclosporin Then isDuplicate = True Else latestDrug.Ciclosporin = True
                                     Case "Mycophenolate"
-                                        If ECGdrug.Mycophenolate Then bInit = True Else ECGdrug.Mycophenolate = True
+                                        If latestDrug.Mycophenolate Then isDuplicate = True Else latestDrug.Mycophenolate = True
                                     Case "Mercaptopurine"
-                                        If ECGdrug.Mercaptopurine Then bInit = True Else ECGdrug.Mercaptopurine = True
+                                        If latestDrug.Mercaptopurine Then isDuplicate = True Else latestDrug.Mercaptopurine = True
                                     Case "Hydroxycarbamide"
-                                        If ECGdrug.Hydroxycarbamide Then bInit = True Else ECGdrug.Hydroxycarbamide = True
+                                        If latestDrug.Hydroxycarbamide Then isDuplicate = True Else latestDrug.Hydroxycarbamide = True
                                     Case "Dapsone"
-                                        If ECGdrug.Dapsone Then bInit = True Else ECGdrug.Dapsone = True
+                                        If latestDrug.Dapsone Then isDuplicate = True Else latestDrug.Dapsone = True
                                     Case "Acitretin"
-                                        If ECGdrug.Acitretin Then bInit = True Else ECGdrug.Acitretin = True
+                                        If latestDrug.Acitretin Then isDuplicate = True Else latestDrug.Acitretin = True
                                     Case Else
-                                        If ECGdrug.Unspecified Then bInit = True Else ECGdrug.Unspecified = True
+                                        If latestDrug.Unspecified Then isDuplicate = True Else latestDrug.Unspecified = True
                                 End Select
                                 ' Start rows are newest first, so a duplicate here is an older
                                 ' open start of a drug already seen.
-                                If bInit Then
+                                If isDuplicate Then
                                     validInit = "Duplicate entry of drug: " & initDrug
 
                                 Else
@@ -2017,42 +2015,42 @@ Public Class fv_NearPatientTesting
 
                                     highriskList.Add(candidateInit)
                                 End If
-                                Dim candidateInit2 As New NPpatient.HighRiskTreatment
-                                candidateInit2.DrugName = initDrug
-                                candidateInit2.ReadCode = ecgRCrow.Readcode
-                                candidateInit2.StartDate = ecgRCrow.StartDate.Date
-                                candidateInit2.extension = ecgRCrow.Value
+                                Dim activeInit As New NPpatient.HighRiskTreatment
+                                activeInit.DrugName = initDrug
+                                activeInit.ReadCode = initRow.Readcode
+                                activeInit.StartDate = initRow.StartDate.Date
+                                activeInit.extension = initRow.Value
 
-                                NPActiveList.Add(candidateInit2)
+                                NPActiveList.Add(activeInit)
                             End If
                             ' Only one of validInit and invalidInit is ever filled in, so the two
                             ' can simply be joined.
-                            thisCriteria.addEvent(ecgRCrow.Item("ReadCode"), initDate, ecgRCrow.Item("Value"), ecgRCrow.Item("Source"), validInit & invalidInit)
+                            thisCriteria.addEvent(initRow.Item("ReadCode"), initDate, initRow.Item("Value"), initRow.Item("Source"), validInit & invalidInit)
                         Next
                     End If
                     If highriskList.Count > 0 Then
 
                         ' This bit uses the contents of the highriskList to audit the treatments
                         Dim initNo As Integer = 1
-                        For Each I As NPpatient.HighRiskTreatment In highriskList
+                        For Each treatment As NPpatient.HighRiskTreatment In highriskList
                             Dim passScript As Boolean = False
                             Dim passMonitor As Boolean = False
-                            Dim treatmentDate As Date = I.StartDate
+                            Dim treatmentDate As Date = treatment.StartDate
                             Dim treatmentStop As Date
-                            If I.EndDate = Nothing Then treatmentStop = SVToolMain.AuditEnd Else treatmentStop = I.EndDate
+                            If treatment.EndDate = Nothing Then treatmentStop = SVToolMain.AuditEnd Else treatmentStop = treatment.EndDate
 
                             ' The windows here are measured back from treatmentStop, while DoAudit
-                            ' measures the overall pass back from quarterEnd, so the two can
+                            ' measures the overall pass back from auditMonthEnd, so the two can
                             ' differ for the same treatment.
-                            Dim scriptExpiry As Date = treatmentStop.AddDays(I.ScriptDays)
-                            Dim drugChapters As String = I.DrugChapters
-                            Dim drugName As String = I.DrugName
+                            Dim scriptExpiry As Date = treatmentStop.AddDays(treatment.ScriptDays)
+                            Dim drugChapters As String = treatment.DrugChapters
+                            Dim drugName As String = treatment.DrugName
                             If drugName = "" Then drugName = "Drug Not specified"
 
                             Dim dr As DataRow() = Nothing
                             Dim monthsFailed As Integer = 0
                             Dim monthsPassed As Integer = 0
-                            Dim monitoringExpiry As Date = treatmentStop.AddDays(I.MonitoringDays)
+                            Dim monitoringExpiry As Date = treatmentStop.AddDays(treatment.MonitoringDays)
                             If drugChapters <> "" Then
 
                                 dr = patientScripts.Select(drugChapters, "DateIssued DESC")
@@ -2070,13 +2068,13 @@ Public Class fv_NearPatientTesting
                                         ' Negating ScriptDays gives the forward coverage of an
                                         ' issue. Example: a script on 01/01/2014 with 92 days
                                         ' covers until 03/04/2014.
-                                        explanation = "Currently passing: passing from " & dateIssued.ToShortDateString & " to " & dateIssued.AddDays(I.ScriptDays * -1).ToShortDateString
+                                        explanation = "Currently passing: passing from " & dateIssued.ToShortDateString & " to " & dateIssued.AddDays(treatment.ScriptDays * -1).ToShortDateString
                                     End If
                                     If dateIssued < scriptExpiry Then
                                         If debugScript.passed Then
-                                            explanation = "Was passing from " & dateIssued.ToShortDateString & " to " & dateIssued.AddDays(I.ScriptDays * -1).ToShortDateString
+                                            explanation = "Was passing from " & dateIssued.ToShortDateString & " to " & dateIssued.AddDays(treatment.ScriptDays * -1).ToShortDateString
                                         Else
-                                            explanation = "Currently failing: was passing from " & dateIssued.ToShortDateString & " to " & dateIssued.AddDays(I.ScriptDays * -1).ToShortDateString
+                                            explanation = "Currently failing: was passing from " & dateIssued.ToShortDateString & " to " & dateIssued.AddDays(treatment.ScriptDays * -1).ToShortDateString
                                         End If
                                     End If
                                     debugScript.addEvent(R.Item("BNFcode"), dateIssued, "", "Script", explanation)
@@ -2094,13 +2092,13 @@ Public Class fv_NearPatientTesting
                                         If monitorDate >= monitoringExpiry And monitorDate <= treatmentStop Then
                                             passMonitor = True
                                             debugMonitor.passed = True
-                                            explain = "Currently passing: passing from " & monitorDate.ToShortDateString & " to " & monitorDate.AddDays(I.MonitoringDays * -1).ToShortDateString
+                                            explain = "Currently passing: passing from " & monitorDate.ToShortDateString & " to " & monitorDate.AddDays(treatment.MonitoringDays * -1).ToShortDateString
                                         End If
                                         If monitorDate < monitoringExpiry Then
                                             If debugMonitor.passed Then
-                                                explain = "Was passing from " & monitorDate.ToShortDateString & " to " & monitorDate.AddDays(I.MonitoringDays * -1).ToShortDateString
+                                                explain = "Was passing from " & monitorDate.ToShortDateString & " to " & monitorDate.AddDays(treatment.MonitoringDays * -1).ToShortDateString
                                             Else
-                                                explain = "Currently failing: passing from " & monitorDate.ToShortDateString & " to " & monitorDate.AddDays(I.MonitoringDays * -1).ToShortDateString
+                                                explain = "Currently failing: passing from " & monitorDate.ToShortDateString & " to " & monitorDate.AddDays(treatment.MonitoringDays * -1).ToShortDateString
                                             End If
                                         End If
                                         debugMonitor.addEvent(R.Item("ReadCode"), monitorDate, "", R.Item("Source"), explain)
@@ -2253,56 +2251,56 @@ Public Class fv_NearPatientTesting
     ''' time.
     ''' </summary>
     Private Sub groupByPatient()
-        Dim PaymentOneParent As New TreeNode("Active Treatments")
+        Dim activeParent As New TreeNode("Active Treatments")
         Dim PaymentOneStarted As New TreeNode("Atypical Antipsychotic Initiations")
 
         Dim UnspecifiedParent As New TreeNode("Unspecified Treatments")
         UnspecifiedParent.Tag = TreeInfo.ToolTipOnly("These patients do not currently have an active high risk treatment or have an unrecognised drug name in the comments.", "Unspecified Treatments")
-        Dim NoEnhancedService As New TreeNode("Inactive Treatments")
-        NoEnhancedService.Tag = TreeInfo.ToolTipOnly("These patients have been receiving treatment long enough that they should be stable and no longer require regular monitoring." & vbNewLine & _
+        Dim inactiveParent As New TreeNode("Inactive Treatments")
+        inactiveParent.Tag = TreeInfo.ToolTipOnly("These patients have been receiving treatment long enough that they should be stable and no longer require regular monitoring." & vbNewLine & _
                                                      "If you feel these patients should still be due a claim then the claim will need to be forced.", "Inactive Patients")
         For Each p As NPpatient In patients
             If p.Enabled Then
                 Dim activePatient As TreeNode = p.GetPatientNode
-                If activePatient.Nodes.Count > 0 Then PaymentOneParent.Nodes.Add(activePatient)
+                If activePatient.Nodes.Count > 0 Then activeParent.Nodes.Add(activePatient)
                 Dim unspecifiedTreatments As TreeNode = p.GetUnspecifiedNodes
                 If unspecifiedTreatments.Nodes.Count > 0 Then UnspecifiedParent.Nodes.Add(unspecifiedTreatments)
                 ' The inactive call uses the same builder with Active False, so a treatment lands
                 ' under exactly one of the two parents.
-                Dim noService As TreeNode = p.GetPatientNode(False)
+                Dim inactivePatient As TreeNode = p.GetPatientNode(False)
 
-                If noService.Nodes.Count > 0 Then NoEnhancedService.Nodes.Add(noService)
+                If inactivePatient.Nodes.Count > 0 Then inactiveParent.Nodes.Add(inactivePatient)
                 Dim patientnotreatment As TreeNode = p.GetNoTreatmentNode
                 If patientnotreatment.Nodes.Count > 0 Then UnspecifiedParent.Nodes.Add(patientnotreatment)
             End If
         Next
 
-        If PaymentOneParent.Nodes.Count > 0 Then
-            Tab.addNode(PaymentOneParent)
+        If activeParent.Nodes.Count > 0 Then
+            Tab.addNode(activeParent)
         End If
         If PaymentOneStarted.Nodes.Count > 0 Then
             Tab.addNode(PaymentOneStarted)
         End If
         If UnspecifiedParent.Nodes.Count > 0 Then Tab.addNode(UnspecifiedParent)
-        If NoEnhancedService.Nodes.Count > 0 Then Tab.addNode(NoEnhancedService)
-        If PaymentOneParent.Nodes.Count > 0 And Not PaymentOneParent.TreeView Is Nothing Then PaymentOneParent.TreeView.SelectedNode = PaymentOneParent
+        If inactiveParent.Nodes.Count > 0 Then Tab.addNode(inactiveParent)
+        If activeParent.Nodes.Count > 0 And Not activeParent.TreeView Is Nothing Then activeParent.TreeView.SelectedNode = activeParent
     End Sub
     ''' <summary>
     ''' Patients without treatments go straight under Unspecified. Type 3 is never requested,
     ''' because Amiodarone never becomes a treatment.
     ''' </summary>
     Private Sub groupByDrugType()
-        Dim PaymentOneParent As New TreeNode("Atypical Antipsychotics")
-        PaymentOneParent.ForeColor = Color.Blue
-        Dim PaymentTwoParent As New TreeNode("Immunosuppressant Drugs")
-        PaymentTwoParent.ForeColor = Color.Blue
+        Dim activeAAParent As New TreeNode("Atypical Antipsychotics")
+        activeAAParent.ForeColor = Color.Blue
+        Dim activeImmParent As New TreeNode("Immunosuppressant Drugs")
+        activeImmParent.ForeColor = Color.Blue
         Dim UnspecifiedParent As New TreeNode("Unspecified Treatments")
         UnspecifiedParent.Tag = TreeInfo.ToolTipOnly("These patients do not currently have an active high risk treatment or have an unrecognised drug name in the comments.", "Unspecified Treatments")
 
-        Dim SubNoEnhancedServiceOne As New TreeNode("Atypical Antipsychotics")
-        SubNoEnhancedServiceOne.ForeColor = Color.Blue
-        Dim SubNoEnhancedServiceTwo As New TreeNode("Immunosuppressant Drugs")
-        SubNoEnhancedServiceTwo.ForeColor = Color.Blue
+        Dim inactiveAAParent As New TreeNode("Atypical Antipsychotics")
+        inactiveAAParent.ForeColor = Color.Blue
+        Dim inactiveImmParent As New TreeNode("Immunosuppressant Drugs")
+        inactiveImmParent.ForeColor = Color.Blue
 
         For Each p As NPpatient In patients
 
@@ -2314,21 +2312,21 @@ Public Class fv_NearPatientTesting
 
                     PatientNode = p.getTypeNodes(1)
                     If PatientNode.Nodes.Count > 0 Then
-                        PaymentOneParent.Nodes.Add(PatientNode)
+                        activeAAParent.Nodes.Add(PatientNode)
                     End If
                     PatientNode = p.getTypeNodes(1, False)
                     If PatientNode.Nodes.Count > 0 Then
-                        SubNoEnhancedServiceOne.Nodes.Add(PatientNode)
+                        inactiveAAParent.Nodes.Add(PatientNode)
                     End If
 
                     ActiveTreatments = True
                     PatientNode = p.getTypeNodes(2)
                     If PatientNode.Nodes.Count > 0 Then
-                        PaymentTwoParent.Nodes.Add(PatientNode)
+                        activeImmParent.Nodes.Add(PatientNode)
                     End If
                     PatientNode = p.getTypeNodes(2, False)
                     If PatientNode.Nodes.Count > 0 Then
-                        SubNoEnhancedServiceTwo.Nodes.Add(PatientNode)
+                        inactiveImmParent.Nodes.Add(PatientNode)
                     End If
 
                     PatientNode = p.getTypeNodes(0)
@@ -2345,11 +2343,11 @@ Public Class fv_NearPatientTesting
         Next
 
         Dim payments As New TreeNode("Active Treatments")
-        If PaymentOneParent.Nodes.Count > 0 Then
-            payments.Nodes.Add(PaymentOneParent)
+        If activeAAParent.Nodes.Count > 0 Then
+            payments.Nodes.Add(activeAAParent)
         End If
-        If PaymentTwoParent.Nodes.Count > 0 Then
-            payments.Nodes.Add(PaymentTwoParent)
+        If activeImmParent.Nodes.Count > 0 Then
+            payments.Nodes.Add(activeImmParent)
         End If
         If payments.Nodes.Count > 0 Then
             Tab.addNode(payments)
@@ -2360,8 +2358,8 @@ Public Class fv_NearPatientTesting
         End If
         Dim parentNode As New TreeNode("Inactive Treatments")
         parentNode.Tag = TreeInfo.ToolTipOnly("These patients have been receiving treatment long enough that they should be stable and no longer require regular monitoring." & vbNewLine & "If you feel these patients should still be due a claim then the claim will need to be forced.", "Inactive Patients")
-        If SubNoEnhancedServiceOne.Nodes.Count > 0 Then parentNode.Nodes.Add(SubNoEnhancedServiceOne)
-        If SubNoEnhancedServiceTwo.Nodes.Count > 0 Then parentNode.Nodes.Add(SubNoEnhancedServiceTwo)
+        If inactiveAAParent.Nodes.Count > 0 Then parentNode.Nodes.Add(inactiveAAParent)
+        If inactiveImmParent.Nodes.Count > 0 Then parentNode.Nodes.Add(inactiveImmParent)
         If parentNode.Nodes.Count > 0 Then
             Tab.addNode(parentNode)
         End If
