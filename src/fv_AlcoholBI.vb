@@ -63,7 +63,7 @@ Public Class fv_AlcoholBI
         'Sign 74 Screening Category
         ReadCodeRows = ReadCodeData.Select(readcodes.GetWhere("Screening"), "StartDate ASC, ReadCode")
 
-        Dim AlcoholScreeningData As Date
+        Dim AlcoholScreeningDate As Date
         Dim AlcoholScreeningRecorded As Boolean
         Dim Sign74Category As String = ""
         Dim CategoryColour As Color
@@ -128,7 +128,7 @@ Public Class fv_AlcoholBI
 
         'Alcohol Screening
         AlcoholScreeningRecorded = False
-        AlcoholScreeningData = Nothing
+        AlcoholScreeningDate = Nothing
         FASTscore = -1
         ' Rows are in ascending date order, tied rows ordered by read code text. The Exit For
         ' below keeps only the first screening on or after the Sign 74 date, and later screenings
@@ -162,7 +162,7 @@ Public Class fv_AlcoholBI
                             Else
                                 ' A result of -1 is treated as unknown. It is shown as "unknown",
                                 ' left out of the averages and never counted as positive.
-                                FASTscore = Convert.ToInt32(GetIntegerValue(ReadCodeRow.Value))
+                                FASTscore = GetIntegerValue(ReadCodeRow.Value)
                                 If FASTscore = -1 Then
                                     ReadCodeValue = "unknown"
                                 Else
@@ -192,7 +192,7 @@ Public Class fv_AlcoholBI
                     ' Only a FAST row sets the screening date. A declined screening leaves it
                     ' Nothing, which skips the consumption and BI-offered lookups and the
                     ' BI-not-recorded warning below.
-                    AlcoholScreeningData = ReadCodeRow.StartDate.Date
+                    AlcoholScreeningDate = ReadCodeRow.StartDate.Date
                     ScreeningText = ReadCodeRow.StartDate.ToString("dd/MM/yyyy") & " - FAST questionnaire - Score: " & ReadCodeValue
                 Else                            ' Alcohol Screening declined
                     Patient.ScreeningDeclined = True
@@ -222,7 +222,7 @@ Public Class fv_AlcoholBI
         Dim dtBIOffered As Date = Nothing
 
         ' Nothing for a Date is Date.MinValue, so this tests whether a FAST screening was found.
-        If Not AlcoholScreeningData = Nothing Then
+        If Not AlcoholScreeningDate = Nothing Then
             Patient.Screened = True
             Dim DailyConsumptionRecorded As Boolean = False
             Dim WeeklyConsumptionRecorded As Boolean = False
@@ -235,7 +235,7 @@ Public Class fv_AlcoholBI
             ' than that date ends the search because no later row can match. Only a value recorded
             ' on the screening date itself counts.
             For Each ReadCodeRow In ReadCodeRows
-                If ReadCodeRow.StartDate.Date = AlcoholScreeningData Then
+                If ReadCodeRow.StartDate.Date = AlcoholScreeningDate Then
                     ' A same-day value from before startOfYear is neither shown nor counted. It
                     ' still sets the recorded flag, so no "not recorded" node appears.
                     If ReadCodeRow.StartDate.Date >= SVToolMain.startOfYear Then
@@ -252,7 +252,7 @@ Public Class fv_AlcoholBI
                     End If
                     DailyConsumptionRecorded = True
                     Exit For
-                ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningData Then
+                ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningDate Then
                     Exit For
                 End If
             Next
@@ -264,7 +264,7 @@ Public Class fv_AlcoholBI
             ' The weekly value follows the same same-day rule and year gating as the daily value
             ' above.
             For Each ReadCodeRow In ReadCodeRows
-                If ReadCodeRow.StartDate.Date = AlcoholScreeningData Then
+                If ReadCodeRow.StartDate.Date = AlcoholScreeningDate Then
                     If ReadCodeRow.StartDate.Date >= SVToolMain.startOfYear Then
                         SMAT2score = GetDecimalValue(ReadCodeRow.Value)
                         If SMAT2score = -1 Then
@@ -278,7 +278,7 @@ Public Class fv_AlcoholBI
                     End If
                     WeeklyConsumptionRecorded = True
                     Exit For
-                ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningData Then
+                ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningDate Then
                     Exit For
                 End If
             Next
@@ -286,7 +286,7 @@ Public Class fv_AlcoholBI
             ' BI Offered
             ReadCodeRows = ReadCodeData.Select(readcodes.GetWhere("BI Offered"), "StartDate DESC")
             For Each ReadCodeRow In ReadCodeRows
-                If ReadCodeRow.StartDate.Date = AlcoholScreeningData Then
+                If ReadCodeRow.StartDate.Date = AlcoholScreeningDate Then
                     ' An offer before startOfYear is ignored here. dtBIOffered then stays Nothing,
                     ' and a BI row further down may fill it in.
                     If ReadCodeRow.StartDate.Date >= SVToolMain.startOfYear Then
@@ -296,7 +296,7 @@ Public Class fv_AlcoholBI
                         Patient.BIOffered = True
                     End If
                     Exit For
-                ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningData Then
+                ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningDate Then
                     Exit For
                 End If
             Next
@@ -310,11 +310,11 @@ Public Class fv_AlcoholBI
         ReadCodeRows = ReadCodeData.Select(readcodes.GetWhere("BI"), "StartDate DESC")
 
         For Each ReadCodeRow In ReadCodeRows
-            ' When screening was declined or missing, AlcoholScreeningData is Date.MinValue, so
+            ' When screening was declined or missing, AlcoholScreeningDate is Date.MinValue, so
             ' every BI row passes this test. Rows come newest first and the search stops at the
             ' first match or at the first row dated before screening. Only the newest BI on or
             ' after screening is ever used.
-            If ReadCodeRow.StartDate.Date >= AlcoholScreeningData Then
+            If ReadCodeRow.StartDate.Date >= AlcoholScreeningDate Then
                 ReadCodeFlag = readcodes.GetFlag(ReadCodeRow.Readcode)
                 If ReadCodeFlag = 1 Then
                     BriefInterventionDate = ReadCodeRow.StartDate.Date
@@ -354,20 +354,20 @@ Public Class fv_AlcoholBI
                     Patient.BIOfferedDate = ReadCodeRow.StartDate.Date
                 End If
                 Exit For
-            ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningData Then
+            ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningDate Then
                 Exit For
             End If
         Next
 
 
         ' VB applies the comparisons before Not and And, so this reads (offer date set) And
-        ' (screening in year). A declined or missing screening leaves AlcoholScreeningData at
+        ' (screening in year). A declined or missing screening leaves AlcoholScreeningDate at
         ' Date.MinValue, so that patient's BI offer is never counted, even when a BI row set
         ' dtBIOffered.
-        If Not dtBIOffered = Nothing And AlcoholScreeningData >= SVToolMain.startOfYear Then counts.BIOffered.Incriment(Patient.Sex)
+        If Not dtBIOffered = Nothing And AlcoholScreeningDate >= SVToolMain.startOfYear Then counts.BIOffered.Incriment(Patient.Sex)
 
         ' BI not recorded when it should have been (only if FAST score >= 3)
-        If Not AlcoholScreeningData = Nothing And Not BIRecorded Then
+        If Not AlcoholScreeningDate = Nothing And Not BIRecorded Then
             ' An unknown score (-1) takes the not-required branch, the same as scores 0 to 2.
             If FASTscore > 2 Then
                 SVToolMain.addNode(Node, SVToolMain.TreeIcon.Warning, "Brief Intervention Not Recorded", "Brief Intervention provided or declined should be recorded on or after the date of screening for any patient with a Fast score of 3 or higher", "Brief Intervention Status", Color.Red)
@@ -478,7 +478,7 @@ Public Class fv_AlcoholBI
                         SVToolMain.addNode(Node, SVToolMain.TreeIcon.ArrowGreen, ReadCodeRow.StartDate.ToString("dd/MM/yyyy") & " - Alcohol Units Consumed on Heaviest Drinking Day: " & ScoreString, "Read code: " & ReadCodeRow.Readcode, "Alcohol Units Consumed on Heaviest Drinking Day", Color.DarkGray)
                         DailyConsumptionRecorded = True
                         Exit For
-                    ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningData Then
+                    ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningDate Then
                         Exit For
                     End If
                 Next
@@ -578,9 +578,8 @@ Public Class fv_AlcoholBI
                 Dim ReadCodeFlag As Integer
                 Dim DebugText As String
                 Dim ReadCodeInfo As String
-                Dim ScreeningFound As Object = True
                 Dim CodePassed As Boolean = False
-                Dim AlcoholScreeningData As Date = Nothing
+                Dim AlcoholScreeningDate As Date = Nothing
 
                 Dim FASTScore As Integer = -1
                 For Each ReadCodeRow In ReadCodeRows
@@ -591,7 +590,7 @@ Public Class fv_AlcoholBI
                         ReadCodeFlag = readcodes.GetFlag(ReadCodeRow.Readcode)
                         DebugInfo.passed = True
                         If ReadCodeFlag = 1 Then        ' FAST questionnaire
-                            AlcoholScreeningData = ReadCodeRow.StartDate.Date
+                            AlcoholScreeningDate = ReadCodeRow.StartDate.Date
                             ReadCodeInfo = ""
                             If ReadCodeRow.Value.Contains("0 - 2") Then
                                 ReadCodeInfo = "0 - 2"
@@ -605,7 +604,7 @@ Public Class fv_AlcoholBI
                                         ReadCodeInfo = ">7"
                                         FASTScore = 8
                                     Else
-                                        FASTScore = Convert.ToInt32(GetIntegerValue(ReadCodeRow.Value))
+                                        FASTScore = GetIntegerValue(ReadCodeRow.Value)
                                         ' Uses the same threshold as the audit: under 3 is
                                         ' negative and -1 is unknown.
                                         Select Case FASTScore
@@ -626,7 +625,6 @@ Public Class fv_AlcoholBI
                                 DebugText = "Passed / Excluded; " & ReadCodeInfo & "; recored in a previous financial year"
                             End If
                         Else
-                            ScreeningFound = True
                             If ReadCodeRow.StartDate.Date >= SVToolMain.startOfYear Then
                                 DebugText = "Passed: Screening declined"
                                 CodePassed = True
@@ -644,7 +642,7 @@ Public Class fv_AlcoholBI
 
 
                 ' Screening consumption and brief intervention offered
-                If Not AlcoholScreeningData = Nothing And AlcoholScreeningData >= SVToolMain.startOfYear Then
+                If Not AlcoholScreeningDate = Nothing And AlcoholScreeningDate >= SVToolMain.startOfYear Then
                     ' Alcohol Units consumed on heaviest drinking day
                     ReadCodeRows = ReadCodeData.Select(readcodes.GetWhere("Daily"), "StartDate DESC")
                     DebugInfo = PatientDebug.newCriteria("Screening: Units consumed on heaviest drinking day", readcodes.GetWhere("Daily"))
@@ -659,7 +657,7 @@ Public Class fv_AlcoholBI
                         End If
                         ' The first same-day row in sort order passes and later ones are marked
                         ' Duplicate, matching the single row the audit takes.
-                        If ReadCodeRow.StartDate.Date = AlcoholScreeningData Then
+                        If ReadCodeRow.StartDate.Date = AlcoholScreeningDate Then
                             If DebugInfo.passed Then
                                 DebugText = "Duplicate; " & ScoreString & " units"
                             Else
@@ -686,7 +684,7 @@ Public Class fv_AlcoholBI
                         Else
                             ScoreString = SMAT2score.ToString
                         End If
-                        If ReadCodeRow.StartDate.Date = AlcoholScreeningData Then
+                        If ReadCodeRow.StartDate.Date = AlcoholScreeningDate Then
                             If DebugInfo.passed Then
                                 DebugText = "Duplicate; " & ScoreString & " units"
                             Else
@@ -705,7 +703,7 @@ Public Class fv_AlcoholBI
                     ReadCodeRows = ReadCodeData.Select(readcodes.GetWhere("BI Offered"), "StartDate DESC")
                     For Each ReadCodeRow In ReadCodeRows
                         DebugText = ""
-                        If ReadCodeRow.StartDate.Date = AlcoholScreeningData Then
+                        If ReadCodeRow.StartDate.Date = AlcoholScreeningDate Then
                             DebugText = "Passed: Brief intervention offered"
                             DebugInfo.passed = True
                         End If
@@ -725,7 +723,7 @@ Public Class fv_AlcoholBI
                     ' newest passes while the rest are duplicates. BriefInterventionDate is set
                     ' for a provided BI from any year, so follow-up rows are still listed for an
                     ' earlier-year BI.
-                    If ReadCodeRow.StartDate.Date >= AlcoholScreeningData Then
+                    If ReadCodeRow.StartDate.Date >= AlcoholScreeningDate Then
                         ReadCodeFlag = readcodes.GetFlag(ReadCodeRow.Readcode)
                         If DebugInfo.passed Then                            'check for duplicate BI date
                             If ReadCodeFlag = 1 Then
@@ -753,7 +751,7 @@ Public Class fv_AlcoholBI
                             End If
                             CodePassed = True
                         End If
-                    ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningData Then
+                    ElseIf ReadCodeRow.StartDate.Date < AlcoholScreeningDate Then
                         DebugText = "Omitted: recorded before screening"
                     End If
 

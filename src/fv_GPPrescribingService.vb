@@ -193,7 +193,7 @@ Public Class fv_GPPrescribingService
     ''' belonging to patients deducted before SixMonthStart, are left out.
     ''' </summary>
     Protected Overrides Sub FillPatients()
-        Dim PatientCode As Decimal = 0
+        Dim progress As Decimal = 0
 
         ' The quarter holding AuditEnd, and the six and twelve months that end with it.
         QuarterStart = New Date(SVToolMain.AuditEnd.Year, ((SVToolMain.AuditEnd.Month - 1) \ 3) * 3 + 1, 1)
@@ -210,7 +210,7 @@ Public Class fv_GPPrescribingService
             ' Each trigger row advances progress by an equal share. Example: 3 rows give 33.33
             ' each, reported as 33, 67 and 100.
             Dim Unit As Decimal = 100 / filtered.Length
-            PatientCode = 0
+            progress = 0
 
             SVToolMain.SetStatusText(Me._ServiceName & ": Filling data table")
 
@@ -281,18 +281,18 @@ Public Class fv_GPPrescribingService
 
                 Else
                     If Not Me._TriggerErrors Is Nothing Then
-                        Dim ErrorDesc As New TreeNode
-                        With ErrorDesc
+                        Dim ErrorNode As New TreeNode
+                        With ErrorNode
                             .Text = "ReadCode dated after date recorded: " & newrow("Surname") & ", " & newrow("Forename") & ", DOB: " & CDate(newrow("DateOfBirth")).ToString("dd/MM/yyyy")
                             .ToolTipText = "Date: " & CDate(newrow("StartDate")).ToString("dd/MM/yyyy") & ControlChars.NewLine & "Date Recorded: " & CDate(newrow("DateRecorded")).ToString("dd/MM/yyyy") & ControlChars.NewLine & "Read code: " & newrow("Readcode")
                         End With
-                        Me._TriggerErrors.Nodes.Add(ErrorDesc)
+                        Me._TriggerErrors.Nodes.Add(ErrorNode)
                     End If
                 End If
 
-                PatientCode = PatientCode + Unit
+                progress = progress + Unit
 
-                _MainWorker.ReportProgress(Convert.ToInt32(PatientCode))
+                _MainWorker.ReportProgress(Convert.ToInt32(progress))
             Next
 
             ' This forces the bar to 100 whatever rounding left.
@@ -402,8 +402,6 @@ Public Class fv_GPPrescribingService
             If patient.OnRegister Then counts.OnRegister.Incriment()
             If patient.NotRegistered Then counts.UnregisteredPatients.Incriment()
 
-            Dim AuditStart As DateTime
-            If StopDate = Nothing Then AuditStart = SVToolMain.AuditEnd Else AuditStart = StopDate
             Dim PaymentCriteria As Integer = 0
 
             SVToolMain.addNode(PatientNode, 23, "Payment criteria", "", "", Color.Blue)
@@ -422,11 +420,11 @@ Public Class fv_GPPrescribingService
             Dim lastDate As Date = Nothing
             Dim rcode As String = ""
 
-            Dim AnnualCriteria As Date
+            Dim HistoryStart As Date
             ' The history window is the earlier of the episode start and AnnualStart, so an
             ' episode that began before the annual period is listed in full. Example: start 10/02
             ' and AnnualStart 01/04 give a window from 10/02.
-            If StartDate < AnnualStart Then AnnualCriteria = StartDate Else AnnualCriteria = AnnualStart
+            If StartDate < AnnualStart Then HistoryStart = StartDate Else HistoryStart = AnnualStart
 
             DMC = PList.Select(Me.readcodes.GetWhere("clinic attendance"), "StartDate DESC, ReadCode")
             Dim ClinicAttendancePass As Boolean = False
@@ -438,9 +436,9 @@ Public Class fv_GPPrescribingService
                     ' Same-day repeats of the same code are skipped. This relies on the sort by
                     ' date then code, which puts duplicates next to each other. lastDate and rcode
                     ' start empty, so the first row is never skipped.
-                    If CDate(rc.StartDate).Date = lastDate And rc.Readcode = rcode Then
+                    If rc.StartDate.Date = lastDate And rc.Readcode = rcode Then
 
-                    ElseIf CDate(rc.StartDate).Date >= AnnualCriteria Then
+                    ElseIf rc.StartDate.Date >= HistoryStart Then
                         Dim rFlag As Integer = readcodes.GetFlag(rc.Readcode)
                         If rFlag = 1 Then
                             ' The first attended row reached is the newest in the window.
@@ -448,25 +446,25 @@ Public Class fv_GPPrescribingService
                             ' Only a "seen in clinic" code dated from QuarterStart to AuditEnd,
                             ' both days included, meets the payment criterion.
                             If rc.StartDate.Date >= QuarterStart And rc.StartDate.Date <= SVToolMain.AuditEnd Then
-                                SVToolMain.addNode(ClinAppNode, 12, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Attended substance misuse appointment", "Read code: " & rc("ReadCode"), "Substance Misuse Appointments", Color.DarkGreen)
+                                SVToolMain.addNode(ClinAppNode, SVToolMain.TreeIcon.Tick, rc.StartDate.ToString("dd/MM/yyyy") & " - Attended substance misuse appointment", "Read code: " & rc("ReadCode"), "Substance Misuse Appointments", Color.DarkGreen)
                                 ClinicAttendancePass = True
 
                             ElseIf rc.StartDate.Date >= StartDate And rc.StartDate.Date < QuarterStart Then
-                                SVToolMain.addNode(ClinAppNode, 0, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Attended substance misuse appointment", "Not recorded during the current quarter." & ControlChars.NewLine & "Read code: " & rc("ReadCode"), "Substance Misuse Appointments", Color.DarkGray)
+                                SVToolMain.addNode(ClinAppNode, 0, rc.StartDate.ToString("dd/MM/yyyy") & " - Attended substance misuse appointment", "Not recorded during the current quarter." & ControlChars.NewLine & "Read code: " & rc("ReadCode"), "Substance Misuse Appointments", Color.DarkGray)
 
                             End If
 
                         Else
                             ' Any flag other than 1 in this group is shown as a non-attendance and
                             ' never counts towards payment.
-                            SVToolMain.addNode(ClinAppNode, 0, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Did not attend substance misuse appointment", "Read code: " & rc("ReadCode"), "Substance Misuse Appointments", Color.DarkGray)
+                            SVToolMain.addNode(ClinAppNode, 0, rc.StartDate.ToString("dd/MM/yyyy") & " - Did not attend substance misuse appointment", "Read code: " & rc("ReadCode"), "Substance Misuse Appointments", Color.DarkGray)
 
                         End If
                     Else
                         Exit For
                     End If
 
-                    lastDate = CDate(rc.StartDate).Date
+                    lastDate = rc.StartDate.Date
                     rcode = rc.Readcode
 
                 Next
@@ -474,15 +472,15 @@ Public Class fv_GPPrescribingService
                 ' The history node is attached on pass and fail alike, so the listing can always
                 ' be expanded.
                 If ClinicAttendancePass Then
-                    SVToolMain.addNode(PatientNode, 12, "Substance Misuse Appointment Attendance", "Expand to list substance misuse appointment attendance for the patients time on the register.", "Substance Misuse Appointments", Color.DarkGreen, ClinAppNode)
+                    SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Tick, "Substance Misuse Appointment Attendance", "Expand to list substance misuse appointment attendance for the patients time on the register.", "Substance Misuse Appointments", Color.DarkGreen, ClinAppNode)
                     counts.Payment_Attendance.Incriment()
                     PaymentCriteria = PaymentCriteria + 1
                 Else
-                    SVToolMain.addNode(PatientNode, 13, "Substance Misuse Appointment Attendance: not recorded within the required dates", "No entries recorded during the current quarter." & ControlChars.NewLine & "The patient must have at least one substance misuse appointment recorded at during the current quarter to qualify for payment." & ControlChars.NewLine & ControlChars.NewLine & "Expand to list clinic attendance for the patients time on the register.", "Substance Misuse Appointment Attendance", Color.Red, ClinAppNode)
+                    SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Cross, "Substance Misuse Appointment Attendance: not recorded within the required dates", "No entries recorded during the current quarter." & ControlChars.NewLine & "The patient must have at least one substance misuse appointment recorded at during the current quarter to qualify for payment." & ControlChars.NewLine & ControlChars.NewLine & "Expand to list clinic attendance for the patients time on the register.", "Substance Misuse Appointment Attendance", Color.Red, ClinAppNode)
 
                 End If
             Else
-                SVToolMain.addNode(PatientNode, 13, "Substance Misuse Clinic Attendance: not recorded", "No entries recorded ever." & ControlChars.NewLine & "The patient must have at least one substance misuse appointment recorded at during the current quarter to qualify for payment.", "Substance Misuse Appointment Attendance", Color.Red)
+                SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Cross, "Substance Misuse Clinic Attendance: not recorded", "No entries recorded ever." & ControlChars.NewLine & "The patient must have at least one substance misuse appointment recorded at during the current quarter to qualify for payment.", "Substance Misuse Appointment Attendance", Color.Red)
 
             End If
 
@@ -500,40 +498,40 @@ Public Class fv_GPPrescribingService
 
                     ' Same duplicate skip as for clinic attendance. It depends on the "StartDate
                     ' DESC, ReadCode" sort.
-                    If CDate(rc.StartDate).Date = lastDate And rc.Readcode = rcode Then
+                    If rc.StartDate.Date = lastDate And rc.Readcode = rcode Then
 
                     Else
                         ' Set from the newest management row before any date test, so Management
                         ' holds the latest entry even when it falls outside the quarter.
                         If patient.IsManagementNull() Then patient.Management = rc.StartDate
 
-                        If CDate(rc.StartDate).Date >= QuarterStart AndAlso CDate(rc.StartDate).Date <= SVToolMain.AuditEnd Then
-                            SVToolMain.addNode(ManageNode, 12, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Substance misuse clinical management plan " & readcodes.GetDescription(rc.Readcode), "Read code: " & rc("ReadCode"), "Clinical Management Plan", Color.DarkGreen)
+                        If rc.StartDate.Date >= QuarterStart AndAlso rc.StartDate.Date <= SVToolMain.AuditEnd Then
+                            SVToolMain.addNode(ManageNode, SVToolMain.TreeIcon.Tick, rc.StartDate.ToString("dd/MM/yyyy") & " - Substance misuse clinical management plan " & readcodes.GetDescription(rc.Readcode), "Read code: " & rc("ReadCode"), "Clinical Management Plan", Color.DarkGreen)
                             ManagmentPass = True
 
-                        ElseIf CDate(rc.StartDate).Date >= AnnualCriteria And CDate(rc.StartDate).Date < QuarterStart Then
-                            SVToolMain.addNode(ManageNode, 0, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Substance misuse clinical management plan " & readcodes.GetDescription(rc.Readcode), "Not recorded during the current quarter." & ControlChars.NewLine & "Read code: " & rc("ReadCode"), "Clinical Management Plan", Color.DarkGray)
+                        ElseIf rc.StartDate.Date >= HistoryStart And rc.StartDate.Date < QuarterStart Then
+                            SVToolMain.addNode(ManageNode, 0, rc.StartDate.ToString("dd/MM/yyyy") & " - Substance misuse clinical management plan " & readcodes.GetDescription(rc.Readcode), "Not recorded during the current quarter." & ControlChars.NewLine & "Read code: " & rc("ReadCode"), "Clinical Management Plan", Color.DarkGray)
 
-                        ElseIf CDate(rc.StartDate).Date < AnnualCriteria Then
+                        ElseIf rc.StartDate.Date < HistoryStart Then
                             Exit For
                         End If
 
                     End If
-                    lastDate = CDate(rc.StartDate).Date
+                    lastDate = rc.StartDate.Date
                     rcode = rc.Readcode
 
                 Next
 
                 If ManagmentPass Then
-                    SVToolMain.addNode(PatientNode, 12, "Clinical Management Plan", "Expand to list all clinical management plan updates during the patients time on the register.", "Clinical Management Plan", Color.DarkGreen, ManageNode)
+                    SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Tick, "Clinical Management Plan", "Expand to list all clinical management plan updates during the patients time on the register.", "Clinical Management Plan", Color.DarkGreen, ManageNode)
                     counts.Payment_Management.Incriment()
                     PaymentCriteria = PaymentCriteria + 1
                 Else
-                    SVToolMain.addNode(PatientNode, 13, "Clinical Management Plan: not recorded within the required dates", "No entries recorded during the current quarter." & ControlChars.NewLine & "The patient must have had their clinical management plan agreed or reviewed at least once in the current quarter to qualify for payment." & ControlChars.NewLine & ControlChars.NewLine & "Expand to list clinic attendance for the patients time on the register.", "Drug Misuse Consultations", Color.Red, ManageNode)
+                    SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Cross, "Clinical Management Plan: not recorded within the required dates", "No entries recorded during the current quarter." & ControlChars.NewLine & "The patient must have had their clinical management plan agreed or reviewed at least once in the current quarter to qualify for payment." & ControlChars.NewLine & ControlChars.NewLine & "Expand to list clinic attendance for the patients time on the register.", "Drug Misuse Consultations", Color.Red, ManageNode)
 
                 End If
             Else
-                SVToolMain.addNode(PatientNode, 13, "Clinical Management Plan: not recorded", "No entries recorded ever." & ControlChars.NewLine & "The patient must have had their clinic management plan agreed or reviewed in the current quarter to qualify for payment.", "Drug Misuse Consultations", Color.Red)
+                SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Cross, "Clinical Management Plan: not recorded", "No entries recorded ever." & ControlChars.NewLine & "The patient must have had their clinic management plan agreed or reviewed in the current quarter to qualify for payment.", "Drug Misuse Consultations", Color.Red)
             End If
 
             '4 Criteria: Prescription
@@ -555,11 +553,11 @@ Public Class fv_GPPrescribingService
 
                     ' As with attendance and management, a script issued from QuarterStart to
                     ' AuditEnd passes, and a later one is skipped.
-                    If rx.DateIssued >= AnnualCriteria Then
+                    If rx.DateIssued >= HistoryStart Then
                         If rx.DateIssued.Date > SVToolMain.AuditEnd Then
 
                         ElseIf rx.DateIssued.Date >= QuarterStart Then
-                            SVToolMain.addNode(ScriptNode, 12, rx.DateIssued.ToString("dd/MM/yyyy") & " - " & rx.DrugName, "BNF Code: " & rx.BNFCode, "Substitute Medication Prescription", Color.DarkGreen)
+                            SVToolMain.addNode(ScriptNode, SVToolMain.TreeIcon.Tick, rx.DateIssued.ToString("dd/MM/yyyy") & " - " & rx.DrugName, "BNF Code: " & rx.BNFCode, "Substitute Medication Prescription", Color.DarkGreen)
                             ScriptCriteria = True
 
                         Else
@@ -575,15 +573,15 @@ Public Class fv_GPPrescribingService
                 Next
 
                 If ScriptCriteria Then
-                    SVToolMain.addNode(PatientNode, 12, "Substitute Medication", "Expand to list all substitute medication prescriptions recorded during the patients time on the register.", "Substitute Medication", Color.DarkGreen, ScriptNode)
+                    SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Tick, "Substitute Medication", "Expand to list all substitute medication prescriptions recorded during the patients time on the register.", "Substitute Medication", Color.DarkGreen, ScriptNode)
                     PaymentCriteria = PaymentCriteria + 1
                     counts.Payment_Script.Incriment()
                 Else
-                    SVToolMain.addNode(PatientNode, 13, "Substitute Medication: not recorded within the required dates", "No substitute medication prescriptions were recorded during the current quarter" & ControlChars.NewLine & "Expand to list all substitute medication prescriptions recorded during the patients time on the register.", "Substitute Medication", Color.Red, ScriptNode)
+                    SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Cross, "Substitute Medication: not recorded within the required dates", "No substitute medication prescriptions were recorded during the current quarter" & ControlChars.NewLine & "Expand to list all substitute medication prescriptions recorded during the patients time on the register.", "Substitute Medication", Color.Red, ScriptNode)
 
                 End If
             Else
-                SVToolMain.addNode(PatientNode, 13, "Substitute Medication: no prescriptions recorded", "No substitute medication prescriptions were recorded ever", "Substitute Medication", Color.Red)
+                SVToolMain.addNode(PatientNode, SVToolMain.TreeIcon.Cross, "Substitute Medication: no prescriptions recorded", "No substitute medication prescriptions were recorded ever", "Substitute Medication", Color.Red)
             End If
 
             SVToolMain.addNode(PatientNode, 23, "Best Practice", "", "", Color.Blue)
@@ -704,7 +702,7 @@ Public Class fv_GPPrescribingService
             If result.ResultDate <> Nothing Then
                 patient.Christo = result.ResultDate
                 ' -1 is treated as no usable score and leaves ChristoScore unset.
-                Dim s As Integer = CInt(GetIntegerValue(result.value))
+                Dim s As Integer = GetIntegerValue(result.value)
                 If s <> -1 Then patient.ChristoScore = s
 
             End If
@@ -733,10 +731,10 @@ Public Class fv_GPPrescribingService
 
                         Else
                             imgIdx = 36
-                            NodeText = "Out of date" & ControlChars.NewLine & "Should be recorded since " & AnnualStart.ToString("dd/MM/yyyy") & ControlChars.NewLine & "Last recorded on " & CDate(rc.StartDate).ToString("dd/MM/yyyy") & ControlChars.NewLine & "Read code: " & rc.Readcode
+                            NodeText = "Out of date" & ControlChars.NewLine & "Should be recorded since " & AnnualStart.ToString("dd/MM/yyyy") & ControlChars.NewLine & "Last recorded on " & rc.StartDate.ToString("dd/MM/yyyy") & ControlChars.NewLine & "Read code: " & rc.Readcode
                         End If
 
-                        SVToolMain.addNode(PatientNode, imgIdx, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Child contact: in regular contact", NodeText, "Child Contact", Color.DarkGray)
+                        SVToolMain.addNode(PatientNode, imgIdx, rc.StartDate.ToString("dd/MM/yyyy") & " - Child contact: in regular contact", NodeText, "Child Contact", Color.DarkGray)
 
                         childContact = True
 
@@ -761,7 +759,7 @@ Public Class fv_GPPrescribingService
                             NodeText = "Out of date" & ControlChars.NewLine & "Should be recorded since " & AnnualStart.ToString("dd/MM/yyyy") & ControlChars.NewLine & "Read code: " & rc.Readcode
                         End If
 
-                        SVToolMain.addNode(PatientNode, iMgidx, CDate(rc.StartDate).ToString("dd/MM/yyyy") & " - Child contact: not in regular contact", NodeText, "Child Contact", Color.DarkGray)
+                        SVToolMain.addNode(PatientNode, iMgidx, rc.StartDate.ToString("dd/MM/yyyy") & " - Child contact: not in regular contact", NodeText, "Child Contact", Color.DarkGray)
 
                         childContact = True
 
@@ -803,7 +801,7 @@ Public Class fv_GPPrescribingService
                 patient.Pass = True
                 ' The claim uses patient.StartDate, which may already have been moved back to an
                 ' earlier start code.
-                AddClaim(CType(patient, DataRow), patient.StartDate, "", Payment, 0, 0)
+                AddClaim(patient, patient.StartDate, "", Payment, 0, 0)
             Else
                 counts.fail.Incriment()
                 ' Force-claim is offered only for patients who fail.
@@ -873,8 +871,8 @@ Public Class fv_GPPrescribingService
 
         output.AddIcon("Patients and Payment Criteria")
         ' These icon indices must match those passed to addNode in AuditPatient.
-        output.AddIcon(12, "Pass")
-        output.AddIcon(13, "Fail")
+        output.AddIcon(SVToolMain.TreeIcon.Tick, "Pass")
+        output.AddIcon(SVToolMain.TreeIcon.Cross, "Fail")
 
         output.AddIcon("Best Practice Criteria")
         output.AddIcon(35, "Up to date")
@@ -918,7 +916,6 @@ Public Class fv_GPPrescribingService
                     Dim RCList() As DataRow = PList.Select(Me.readcodes.GetWhere("enhanced service"), "StartDate DESC, ReadCode")
 
                     If RCList.Length > 0 Then
-                        Dim newcriteria As Boolean = False
                         For Each rc As EScroSVNew.RCData.ReadcodesRow In RCList
                             Dim extension As String = ""
                             If Me.readcodes.GetFlag(rc.Readcode) = 1 Then
@@ -979,8 +976,6 @@ Public Class fv_GPPrescribingService
                         dc = pd.newCriteria("Payment criteria 4: Substitute Medication", Me.Scripts.ScriptQuery)
 
                         Dim scrip() As EScroSVNew.RCData.ScriptsRow = GetPatientsScripts(patient.PatientKey).Select(Me.Scripts.ScriptQuery, "DateIssued DESC")
-
-                        Dim newcriteria As Boolean = True
 
                         For Each rx As EScroSVNew.RCData.ScriptsRow In scrip
                             Dim extension As String = ""
@@ -1178,10 +1173,6 @@ Public Class fv_GPPrescribingService
 
         Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC, ReadCode")
 
-        Dim NodeExists As Boolean = False
-        Dim lastRowNode As TreeNode = Nothing
-        Dim lastDesc As Date = Nothing
-
         Dim ImgIdx As Integer = Nothing
         Dim NodeText As String = ""
         Dim ToolTip As String = ""
@@ -1197,7 +1188,7 @@ Public Class fv_GPPrescribingService
             If BestPractice Then
                 ImgIdx = 35
             Else
-                ImgIdx = 12
+                ImgIdx = SVToolMain.TreeIcon.Tick
                 nodeForeColor = Color.DarkGreen
             End If
 
@@ -1213,7 +1204,7 @@ Public Class fv_GPPrescribingService
             If BestPractice Then
                 ImgIdx = 37
             Else
-                ImgIdx = 13
+                ImgIdx = SVToolMain.TreeIcon.Cross
                 nodeForeColor = Color.Red
             End If
 
@@ -1245,21 +1236,21 @@ Public Class fv_GPPrescribingService
         Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC")
 
         For Each row In rows
-            Dim CurrentDesc As Date = CDate(row("StartDate")).Date
+            Dim entryDate As Date = CDate(row("StartDate")).Date
             Dim extension As String = ""
             If Not dc.passed Then
                 Result.pass = True
                 Result.ReadCode = CStr(row("ReadCode"))
-                Result.ResultDate = CurrentDesc
+                Result.ResultDate = entryDate
                 Result.value = CStr(row("Value"))
                 extension = "Pass: most recent entry"
                 dc.passed = True
             End If
 
             If IncludeExtension Then
-                dc.addEvent(CStr(row("ReadCode")), CurrentDesc, CStr(row("Value")), CStr(row("Source")), extension)
+                dc.addEvent(CStr(row("ReadCode")), entryDate, CStr(row("Value")), CStr(row("Source")), extension)
             Else
-                dc.addEvent(CStr(row("ReadCode")), CurrentDesc, , CStr(row("Source")), extension)
+                dc.addEvent(CStr(row("ReadCode")), entryDate, , CStr(row("Source")), extension)
             End If
 
         Next
@@ -1278,7 +1269,7 @@ Public Class fv_GPPrescribingService
         ' Entries dated after AuditEnd are left out, as for attendance and management.
         Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC").Where(Function(r) CDate(r("StartDate")).Date <= SVToolMain.AuditEnd).ToArray
 
-        Dim ImgIdx As SVToolMain.TreeIcon = 12
+        Dim ImgIdx As SVToolMain.TreeIcon = SVToolMain.TreeIcon.Tick
         Dim nodeForeColor As Color = Color.DarkGray
         Dim NodeText As String = ""
         Dim ToolTip As String = ""
@@ -1291,7 +1282,7 @@ Public Class fv_GPPrescribingService
                 If BestPractice Then
                     ImgIdx = 35
                 Else
-                    ImgIdx = 12
+                    ImgIdx = SVToolMain.TreeIcon.Tick
                     nodeForeColor = Color.DarkGreen
                 End If
 
@@ -1319,7 +1310,7 @@ Public Class fv_GPPrescribingService
                 Else
                     NodeText = subject & " recorded out with the required dates"
                     nodeForeColor = Color.Red
-                    ImgIdx = 13
+                    ImgIdx = SVToolMain.TreeIcon.Cross
                     ToolTip = "Out of date" & ControlChars.NewLine & "Must be recorded since " & SearchDate.ToString("dd/MM/yyyy") & ControlChars.NewLine & "Last recorded on " & Result.ResultDateString & " (Read code: " & Result.ReadCode & ")"
                 End If
                 Result.FailReason = "Out of date. Not recorded since " & SearchDate.ToString("dd/MM/yyyy") & ". Last recorded on " & Result.ResultDateString
@@ -1331,7 +1322,7 @@ Public Class fv_GPPrescribingService
                 Result.FailReason = "Never recorded, should be recorded at least once since " & SearchDate.ToString("dd/MM/yyyy")
                 ToolTip = "Never recorded" & ControlChars.NewLine & "Should be recorded at least once since " & SearchDate.ToString("dd/MM/yyyy")
             Else
-                ImgIdx = 13
+                ImgIdx = SVToolMain.TreeIcon.Cross
                 nodeForeColor = Color.Red
                 Result.FailReason = "Never recorded, must be recorded at least once since " & SearchDate.ToString("dd/MM/yyyy")
                 ToolTip = "Never recorded" & ControlChars.NewLine & "Must be recorded at least once since " & SearchDate.ToString("dd/MM/yyyy")
@@ -1365,20 +1356,18 @@ Public Class fv_GPPrescribingService
         Dim rows() As DataRow = RCtable.Select(query, "StartDate DESC").Where(Function(r) CDate(r("StartDate")).Date <= SVToolMain.AuditEnd).ToArray
 
         Dim NodeExists As Boolean = False
-        Dim pnode As TreeNode = Nothing
-        Dim lastDesc As Date = Nothing
 
 
         For Each row In rows
-            Dim CurrentDesc As Date = CDate(row("StartDate")).Date
+            Dim entryDate As Date = CDate(row("StartDate")).Date
             Dim extension As String = ""
 
-            If CurrentDesc >= SearchDate Then
+            If entryDate >= SearchDate Then
                 dc.passed = True
                 If NodeExists = False Then
                     Result.pass = True
                     Result.ReadCode = CStr(row("ReadCode"))
-                    Result.ResultDate = CurrentDesc
+                    Result.ResultDate = entryDate
                     Result.value = CStr(row("Value"))
                     extension = "Passed"
                     NodeExists = True
@@ -1386,7 +1375,7 @@ Public Class fv_GPPrescribingService
             Else
                 If NodeExists = False Then
                     Result.ReadCode = CStr(row("ReadCode"))
-                    Result.ResultDate = CurrentDesc
+                    Result.ResultDate = entryDate
                     Result.value = CStr(row("Value"))
                     NodeExists = True
                     extension = "Failed: required after " & SearchDate.ToString("dd/MM/yyyy")
@@ -1394,9 +1383,9 @@ Public Class fv_GPPrescribingService
             End If
 
             If IncludeExtension Then
-                dc.addEvent(CStr(row("ReadCode")), CurrentDesc, CStr(row("Value")), CStr(row("Source")), extension)
+                dc.addEvent(CStr(row("ReadCode")), entryDate, CStr(row("Value")), CStr(row("Source")), extension)
             Else
-                dc.addEvent(CStr(row("ReadCode")), CurrentDesc, , CStr(row("Source")), extension)
+                dc.addEvent(CStr(row("ReadCode")), entryDate, , CStr(row("Source")), extension)
             End If
         Next
 
