@@ -222,15 +222,11 @@ Public Class fv_IUCD
     End Sub
 
     Public Function GetTriggers() As String()
-        Dim RCtrigger As String()
-        RCtrigger = ReadCodes.GetTriggers(0)
-        Return RCtrigger
+        Return ReadCodes.GetTriggers(0)
     End Function
 
     Public Function GetReadCodes() As String()
-        Dim RCstring As String()
-        RCstring = ReadCodes.GetReadCodes
-        Return RCstring
+        Return ReadCodes.GetReadCodes
     End Function
 
     Public Function AuditCompleted() As Boolean
@@ -420,14 +416,14 @@ Public Class fv_IUCD
                             If fitpoints = 3 Then
                                 pass = True
                                 Counts.Incriment("FitPass")
-                                thisIUCDfit.node.ImageIndex = 12
-                                thisIUCDfit.node.SelectedImageIndex = 12
+                                thisIUCDfit.node.ImageIndex = TreeIcon.THUMBSUP
+                                thisIUCDfit.node.SelectedImageIndex = TreeIcon.THUMBSUP
                                 AddToExport(MainDataSet, p, ServiceNameFit, "", servicedate, PaymentFit, 0, 0)
                             Else
                                 HasFails = True
                                 Counts.Incriment("FitFail")
-                                thisIUCDfit.node.ImageIndex = 13
-                                thisIUCDfit.node.SelectedImageIndex = 13
+                                thisIUCDfit.node.ImageIndex = TreeIcon.THUMBSDOWN
+                                thisIUCDfit.node.SelectedImageIndex = TreeIcon.THUMBSDOWN
                                 ThisPatientInfo.AllowForceClaim = True
                             End If
                             thisPatient.addFit(thisIUCDfit)
@@ -465,8 +461,7 @@ Public Class fv_IUCD
                                 'Note the first check or re-check this year will be assumed to be the paid one
                                 'The others will be not shaded out
 
-                                Dim Date2 As Date = CDate(AC("StartDate"))
-                                Dim thisAnnualCheckDate As Date = Date2.Date
+                                Dim thisAnnualCheckDate As Date = CDate(AC("StartDate")).Date
                                 ' if row is before start of year then flag this patient
                                 ' if row  is after end of audit then mark the patient included if the initial row is also that date. This should never happen.
                                 If thisAnnualCheckDate >= SVToolMain.startOfYear AndAlso thisAnnualCheckDate <= SVToolMain.AuditEnd Then
@@ -477,8 +472,8 @@ Public Class fv_IUCD
                                         thisAnnualCheck.nodeText = "First Annual Check this year"
 
                                         Counts.Incriment("Paid Annual Checks")
-                                        thisAnnualCheck.node.ImageIndex = 12
-                                        thisAnnualCheck.node.SelectedImageIndex = 12
+                                        thisAnnualCheck.node.ImageIndex = TreeIcon.THUMBSUP
+                                        thisAnnualCheck.node.SelectedImageIndex = TreeIcon.THUMBSUP
                                         thisAnnualCheck.node.ForeColor = Color.DarkGreen
                                         thisAnnualCheck.isFirst = True
                                         thisPatient.passCheck = True
@@ -525,8 +520,7 @@ Public Class fv_IUCD
                             ' trigger row on that date is paid.
                             Dim thisRemovalRows() As DataRow = patientTable.Select(ReadCodes.GetWhere("Removal"), "StartDate ASC")
                             For Each RR As DataRow In thisRemovalRows
-                                Dim Date2 As Date = CDate(RR("StartDate"))
-                                Dim removalDate As Date = Date2.Date
+                                Dim removalDate As Date = CDate(RR("StartDate")).Date
                                 If removalDate >= SVToolMain.startOfYear AndAlso removalDate <= SVToolMain.AuditEnd Then
                                     'Any of these readcodes will pass because in the event that the patient has had severe bleeding then they are allowed and re-insertion after 3 months.
                                     'if the first entry this year is before this date, then this patient should be flagged.
@@ -535,8 +529,8 @@ Public Class fv_IUCD
                                         thisRemoval.node.Text = servicedate.ToString("dd/MM/yyyy") & " - First Removal this year"
                                         thisRemoval.nodeText = "First Removal this year"
                                         Counts.Incriment("Paid Removals")
-                                        thisRemoval.node.ImageIndex = 12
-                                        thisRemoval.node.SelectedImageIndex = 12
+                                        thisRemoval.node.ImageIndex = TreeIcon.THUMBSUP
+                                        thisRemoval.node.SelectedImageIndex = TreeIcon.THUMBSUP
                                         thisRemoval.node.ForeColor = Color.DarkGreen
                                         thisRemoval.isFirst = True
                                         AddToExport(MainDataSet, p, ServiceNameRemoval, "", servicedate, PaymentCheck, 0, 0)
@@ -574,21 +568,20 @@ Public Class fv_IUCD
                             thisPatientInfo.AllowDebug = True
                             thisPatientInfo.ToolTipTitle = surname & ", " & forename
 
-                            Dim IsNoVisitThisYear As Boolean = True
-                            Dim extraInfo As Date = Nothing
-                            Dim DateWithinWeek As New Date
+                            Dim noRecentESEntry As Boolean = True
+                            Dim esEntryDate As Date = Nothing
+                            Dim firstSixWeekCheckDate As New Date
                             ' Oldest first, so the loop stops at the earliest 6 week check between
                             ' startOfYear and AuditEnd. Its date feeds the tooltip, and the
                             ' trigger row is the first only if it falls on that date.
                             Dim SixWeekCheckRows() As DataRow = patientTable.Select(ReadCodes.GetWhere("6 week"), "StartDate ASC")
                             For Each SixWeekCheck As DataRow In SixWeekCheckRows
                                 'Iterate through 6 week check events and find the first one this year
-                                Dim Date2 As Date = CDate(SixWeekCheck("StartDate"))
-                                Dim thisSixWeekCheckDate As Date = Date2.Date
+                                Dim thisSixWeekCheckDate As Date = CDate(SixWeekCheck("StartDate")).Date
                                 ' if row is before start of year then flag this patient
                                 ' if row  is after end of audit then mark the patient included if the initial row is also that date. This should never happen.
                                 If thisSixWeekCheckDate >= SVToolMain.startOfYear AndAlso thisSixWeekCheckDate <= SVToolMain.AuditEnd Then
-                                    DateWithinWeek = thisSixWeekCheckDate
+                                    firstSixWeekCheckDate = thisSixWeekCheckDate
                                     If thisSixWeekCheckDate = CDate(p("StartDate")).Date Then
                                         this6WeekCheck.isFirst = True
                                     Else
@@ -601,15 +594,14 @@ Public Class fv_IUCD
                             ' between 84 days (12 weeks) before the check and the check date
                             ' itself. For example, a check 84 days after the ES entry finds it,
                             ' but one 85 days after does not.
-                            Dim IUCDES6WeekCheckRows() As DataRow = patientTable.Select(ReadCodes.GetWhere("IUCD ES"), "StartDate DESC")
-                            For Each IUCDES As DataRow In IUCDES6WeekCheckRows
+                            Dim esEntryRows() As DataRow = patientTable.Select(ReadCodes.GetWhere("IUCD ES"), "StartDate DESC")
+                            For Each IUCDES As DataRow In esEntryRows
                                 'Iterate through IUCD ES entries, most recent first
-                                Dim Date2 As Date = CDate(IUCDES("StartDate"))
-                                Dim thisES As Date = Date2.Date
+                                Dim thisES As Date = CDate(IUCDES("StartDate")).Date
                                 ' get the most recent IUCD ES entry within 84 days prior to this service date
                                 If thisES >= servicedate.AddDays(-84) AndAlso thisES <= servicedate Then
-                                    extraInfo = thisES
-                                    IsNoVisitThisYear = False
+                                    esEntryDate = thisES
+                                    noRecentESEntry = False
                                     Exit For
                                 End If
                             Next
@@ -618,7 +610,7 @@ Public Class fv_IUCD
                             ' paid, and only for the first in-year check. When an ES entry is
                             ' found, the check is shown with the fitting date and never generates
                             ' a claim.
-                            If IsNoVisitThisYear Then
+                            If noRecentESEntry Then
                                 this6WeekCheck.node.Text = servicedate.ToString("dd/MM/yyyy") & " - IUCD 6 week check for fitting out with practice"
                                 this6WeekCheck.nodeText = "IUCD 6 week check for fitting out with practice"
 
@@ -626,8 +618,8 @@ Public Class fv_IUCD
                                     Counts.Incriment("Paid 6 week checks")
 
                                     this6WeekCheck.node.ForeColor = Color.DarkGreen
-                                    this6WeekCheck.node.ImageIndex = 12
-                                    this6WeekCheck.node.SelectedImageIndex = 12
+                                    this6WeekCheck.node.ImageIndex = TreeIcon.THUMBSUP
+                                    this6WeekCheck.node.SelectedImageIndex = TreeIcon.THUMBSUP
 
                                     this6WeekCheck.GeneratesClaim = True
 
@@ -636,7 +628,7 @@ Public Class fv_IUCD
                                     AddToExport(MainDataSet, p, ServiceName6WeekCheck, "", servicedate, PaymentCheck, 0, 0)
                                 Else
                                     this6WeekCheck.node.ToolTipText = "Not the first 6 week check this year." & vbNewLine & _
-                                "First 6 week check this year was on " & DateWithinWeek.ToString("dd/MM/yyyy")
+                                "First 6 week check this year was on " & firstSixWeekCheckDate.ToString("dd/MM/yyyy")
 
                                     this6WeekCheck.node.ForeColor = Color.DarkGray
                                     this6WeekCheck.GeneratesClaim = False
@@ -646,7 +638,7 @@ Public Class fv_IUCD
                                 End If
                             Else
                                 this6WeekCheck.node.Text = servicedate.ToString("dd/MM/yyyy") & " - IUCD 6 week check"
-                                thisPatientInfo.ToolTipText = "Fitting on " & extraInfo.ToString("dd/MM/yyyy")
+                                thisPatientInfo.ToolTipText = "Fitting on " & esEntryDate.ToString("dd/MM/yyyy")
                                 this6WeekCheck.nodeText = "IUCD 6 week check"
 
                                 this6WeekCheck.node.ForeColor = Color.DarkGray
@@ -786,7 +778,7 @@ Public Class fv_IUCD
             Return Counts.GetCount("Paid 6 week checks")
         End Get
     End Property
-    Protected Function CheckForEntry(ByVal nodename As TreeNode, ByVal RCtable As DataTable, ByVal subject As String, ByVal RCfilter As String, ByVal SearchDate As Date) As result
+    Protected Function CheckForEntry(ByVal parentNode As TreeNode, ByVal RCtable As DataTable, ByVal subject As String, ByVal RCfilter As String, ByVal SearchDate As Date) As result
         ' Starting from Nothing leaves pass False and readcode and failReason Nothing. failReason
         ' is only filled when nothing matched, so callers read it only on failure.
         Dim result As result = Nothing
@@ -795,15 +787,14 @@ Public Class fv_IUCD
         ' after SearchDate never count. For example, counselling recorded 90 days before the
         ' fitting passes, but 91 days before fails. Rows are sorted newest first, so the entry
         ' shown on the tree is the most recent one inside the window.
-        Dim entryCheck As Date = SearchDate.AddDays(-90)
+        Dim windowStart As Date = SearchDate.AddDays(-90)
         Dim RCrows() As DataRow
         RCrows = RCtable.Select(RCfilter, "StartDate DESC")
         If RCrows.Length > 0 Then
             For Each RCrow As DataRow In RCrows
-                Dim Date2 As Date = CDate(RCrow("StartDate"))
-                EntryDate = Date2.Date
-                If EntryDate >= entryCheck AndAlso EntryDate <= SearchDate Then
-                    addNode(nodename, TreeIcon.THUMBSUP, EntryDate.ToString("dd/MM/yyyy") & " - " & subject & " recorded", "Read code: " & RCrow("ReadCode"), subject, Color.DarkGreen, Nothing)
+                EntryDate = CDate(RCrow("StartDate")).Date
+                If EntryDate >= windowStart AndAlso EntryDate <= SearchDate Then
+                    addNode(parentNode, TreeIcon.THUMBSUP, EntryDate.ToString("dd/MM/yyyy") & " - " & subject & " recorded", "Read code: " & RCrow("ReadCode"), subject, Color.DarkGreen, Nothing)
                     result.readcode = RCrow("ReadCode")
                     result.pass = True
                     Exit For
@@ -811,8 +802,8 @@ Public Class fv_IUCD
             Next
         End If
         If Not result.pass Then
-            addNode(nodename, TreeIcon.THUMBSDOWN, subject & " not recorded", "Must be recorded no more than 90 days prior to fitting" & vbNewLine & "(Between " & entryCheck.ToString("dd/MM/yyyy") & " and " & SearchDate.ToString("dd/MM/yyyy") & ")", subject, Color.Red, Nothing)
-            result.failReason = "Must be recorded no more than 90 days prior to fitting. (Between " & entryCheck.ToString("dd/MM/yyyy") & " and " & SearchDate.ToString("dd/MM/yyyy") & ")"
+            addNode(parentNode, TreeIcon.THUMBSDOWN, subject & " not recorded", "Must be recorded no more than 90 days prior to fitting" & vbNewLine & "(Between " & windowStart.ToString("dd/MM/yyyy") & " and " & SearchDate.ToString("dd/MM/yyyy") & ")", subject, Color.Red, Nothing)
+            result.failReason = "Must be recorded no more than 90 days prior to fitting. (Between " & windowStart.ToString("dd/MM/yyyy") & " and " & SearchDate.ToString("dd/MM/yyyy") & ")"
         End If
         Return result
     End Function
@@ -822,7 +813,6 @@ Public Class fv_IUCD
     ''' instead of stopping at the first match. The trace is written to the Debug table.
     ''' </summary>
     Public Sub DebugPatient(ByVal patientKey As String)
-        Dim thisdate As DateTime = Now
         Dim AuditCheck As DataRow()
         AuditCheck = AuditTable.Select("PatientKey = '" & Replace(patientKey, "'", "''") & "'", "StartDate ASC")
         If AuditCheck.Length > 0 Then
@@ -834,8 +824,7 @@ Public Class fv_IUCD
                     patientTable.ImportRow(trow)
                 Next
 
-                Dim thisdateTime As Date = row("StartDate")
-                Dim servicestartdate As Date = thisdateTime.Date
+                Dim servicestartdate As Date = CDate(row("StartDate")).Date
                 Dim readcode As String = row("Readcode")
                 Dim dbgPatient As ServiceDebug.DebugPatient = IUCDdebug.addPatient(patientKey, servicestartdate, readcode)
 
@@ -847,8 +836,7 @@ Public Class fv_IUCD
                     Dim result As String = ""
                     For Each PRow As DataRow In ProcedureRows
                         ' Add each row as a new event within the criteria.
-                        Dim thisdateTime2 As Date = PRow("StartDate")
-                        Dim procedureDate As Date = thisdateTime2.Date
+                        Dim procedureDate As Date = CDate(PRow("StartDate")).Date
                         Dim EvtResult As String = ""
                         ' The first procedure on the service date passes the criterion; later ones
                         ' on that date are labelled duplicates.
@@ -874,8 +862,7 @@ Public Class fv_IUCD
                         'Iterate through each Annual check event, and add it to the tree.
                         'Note the first check or re-check this year will be assumed to be the paid one
                         'The others will be not shaded out
-                        Dim thisdateTime3 As Date = AC("StartDate")
-                        Dim thisAnnualCheckDate As Date = thisdateTime3.Date
+                        Dim thisAnnualCheckDate As Date = CDate(AC("StartDate")).Date
                         Dim EvtResult As String = ""
                         ' if row is before start of year then flag this patient
                         ' if row  is after end of audit then mark the patient included if the initial row is also that date. This should never happen.
@@ -910,12 +897,11 @@ Public Class fv_IUCD
 
                 Else
 
-                    Dim thisRemoval As ServiceDebug.debugCriteria = dbgPatient.newCriteria("Removal", "")
+                    Dim dbgRemoval As ServiceDebug.debugCriteria = dbgPatient.newCriteria("Removal", "")
                     Dim thisRemovalRows() As DataRow = patientTable.Select(ReadCodes.GetWhere("Removal"), "StartDate ASC")
                     Dim firstRemoval As Boolean = False
                     For Each RR As DataRow In thisRemovalRows
-                        Dim thisdateTime3 As Date = RR("StartDate")
-                        Dim thisRemovalDate As Date = thisdateTime3.Date
+                        Dim thisRemovalDate As Date = CDate(RR("StartDate")).Date
                         Dim EvtResult As String = ""
 
                         If thisRemovalDate >= SVToolMain.startOfYear AndAlso thisRemovalDate <= SVToolMain.AuditEnd Then
@@ -926,7 +912,7 @@ Public Class fv_IUCD
                                 If Not firstRemoval Then
                                     EvtResult = "Match (Passed): First entry this year"
                                     firstRemoval = True
-                                    thisRemoval.passed = True
+                                    dbgRemoval.passed = True
                                 Else
                                     EvtResult = "Match: Not first this year"
                                 End If
@@ -947,7 +933,7 @@ Public Class fv_IUCD
                                 EvtResult = "After audit end"
                             End If
                         End If
-                        thisRemoval.addEvent(RR("ReadCode"), thisRemovalDate, "", RR("Source"), EvtResult)
+                        dbgRemoval.addEvent(RR("ReadCode"), thisRemovalDate, "", RR("Source"), EvtResult)
                     Next
                 End If
             Next
@@ -962,7 +948,7 @@ Public Class fv_IUCD
         Dim thisCriteria As ServiceDebug.debugCriteria = p.newCriteria(subject, RCfilter)
 
         Dim EntryDate As Date
-        Dim entryCheck As Date = SearchDate.AddDays(-90)
+        Dim windowStart As Date = SearchDate.AddDays(-90)
 
         Dim RCrows() As DataRow
         RCrows = RCtable.Select(RCfilter, "StartDate DESC")
@@ -970,10 +956,9 @@ Public Class fv_IUCD
             Dim EvtResult As String
             For Each RCrow As DataRow In RCrows
                 EvtResult = ""
-                Dim Date2 As Date = CDate(RCrow("StartDate"))
-                EntryDate = Date2.Date
+                EntryDate = CDate(RCrow("StartDate")).Date
 
-                If EntryDate >= entryCheck Then
+                If EntryDate >= windowStart Then
                     If EntryDate <= SearchDate Then
                         thisCriteria.passed = True
                         EvtResult = "Passed on this entry"
@@ -1241,8 +1226,8 @@ Public Class fv_IUCD
                 node.Text = check.startDate.ToString("dd/MM/yyyy") & " - " & surname & ", " & forename & " ; DOB: " & dateofbirth.ToString("dd/MM/yyyy") & " ; CHI: " & CHINumber
                 If check.isFirst Then
                     node.ForeColor = Color.BlueViolet
-                    node.ImageIndex = 12
-                    node.SelectedImageIndex = 12
+                    node.ImageIndex = TreeIcon.THUMBSUP
+                    node.SelectedImageIndex = TreeIcon.THUMBSUP
                 Else
                     node.ForeColor = Color.DarkGray
                     node.ToolTipText = check.node.ToolTipText
@@ -1261,8 +1246,8 @@ Public Class fv_IUCD
                 node.Text = removal.startDate.ToString("dd/MM/yyyy") & " - " & surname & ", " & forename & " ; DOB: " & dateofbirth.ToString("dd/MM/yyyy") & " ; CHI: " & CHINumber
                 If removal.isFirst Then
                     node.ForeColor = Color.BlueViolet
-                    node.ImageIndex = 12
-                    node.SelectedImageIndex = 12
+                    node.ImageIndex = TreeIcon.THUMBSUP
+                    node.SelectedImageIndex = TreeIcon.THUMBSUP
                 Else
                     node.ForeColor = Color.DarkGray
                     node.ToolTipText = removal.node.ToolTipText
@@ -1280,8 +1265,8 @@ Public Class fv_IUCD
                 node.Text = SixWeekCheck.startDate.ToString("dd/MM/yyyy") & " - " & surname & ", " & forename & " ; DOB: " & dateofbirth.ToString("dd/MM/yyyy") & " ; CHI: " & CHINumber
                 If SixWeekCheck.GeneratesClaim Then
                     node.ForeColor = Color.BlueViolet
-                    node.ImageIndex = 12
-                    node.SelectedImageIndex = 12
+                    node.ImageIndex = TreeIcon.THUMBSUP
+                    node.SelectedImageIndex = TreeIcon.THUMBSUP
                 Else
                     node.ForeColor = Color.DarkGray
                     node.ToolTipText = SixWeekCheck.node.ToolTipText

@@ -232,7 +232,7 @@ Public Class fv_MinorInjury
 
             For Each thisRow As DataRow In Me.AuditTable.Rows
 
-                ' get the data for the thisRows associate with the datarows
+                ' get the data associated with this row
                 Try
 
                     ' Set as soon as any row exists, even if that row later lands in the error
@@ -292,7 +292,7 @@ Public Class fv_MinorInjury
                             Dim codedate As Date = CDate(drow("StartDate")).Date
                             ' is this code a diagnosis?
 
-                            Dim [type] As String = ReadCodes.GetCriteriaName(codeRC)
+                            Dim criteriaName As String = ReadCodes.GetCriteriaName(codeRC)
                             ' After the loop, thisDiagnosis holds the description of the last
                             ' diagnosis or referral examined. An unrecognised code puts back the
                             ' earlier value in Case Else.
@@ -301,7 +301,7 @@ Public Class fv_MinorInjury
 
 
                             ' add the diagnosis code to the tree
-                            Select Case [type]
+                            Select Case criteriaName
 
                                 Case "diagnosis"
                                     ' A diagnosis code with no description neither counts nor
@@ -399,27 +399,27 @@ Public Class fv_MinorInjury
                 Catch ex As Exception
                     ' Fallback text for the error node. Each field is replaced only when the raw
                     ' value is present, and a DOB is replaced only when it parses as a date.
-                    Dim csn As String = "<invalid surname>"
-                    Dim cfn As String = "<invalid forename>"
-                    Dim cDOB As String = "<invalid date of birth>"
-                    Dim cCHI As String = "<invalid CHInumber>"
+                    Dim surname As String = "<invalid surname>"
+                    Dim forename As String = "<invalid forename>"
+                    Dim dob As String = "<invalid date of birth>"
+                    Dim chi As String = "<invalid CHInumber>"
 
                     ' Raw stored values are used here, without the proper-case conversion.
-                    If Not IsDBNull(thisRow("Surname")) Then csn = CStr(thisRow("Surname"))
-                    If Not IsDBNull(thisRow("Forename")) Then cfn = CStr(thisRow("Forename"))
+                    If Not IsDBNull(thisRow("Surname")) Then surname = CStr(thisRow("Surname"))
+                    If Not IsDBNull(thisRow("Forename")) Then forename = CStr(thisRow("Forename"))
                     If Not IsDBNull(thisRow("DateOfBirth")) Then
                         If IsDate(thisRow("DateOfBirth")) Then
                             Dim dobDate As Date = CDate(thisRow("DateOfBirth"))
-                            cDOB = dobDate.ToString("dd/MM/yyyy")
+                            dob = dobDate.ToString("dd/MM/yyyy")
                         End If
                     End If
-                    If Not IsDBNull(thisRow("CHINumber")) Then cCHI = CStr(thisRow("CHINumber"))
+                    If Not IsDBNull(thisRow("CHINumber")) Then chi = CStr(thisRow("CHINumber"))
 
 
-                    Dim pnode As New TreeNode
-                    pnode.Text = csn + "; " + cfn + "; DOB: " + cDOB + "; CHI: " + cCHI
-                    pnode.Tag = TreeInfo.ToolTipOnly(ex.Message)
-                    UnhandledErrors.Nodes.Add(pnode)
+                    Dim errorNode As New TreeNode
+                    errorNode.Text = surname + "; " + forename + "; DOB: " + dob + "; CHI: " + chi
+                    errorNode.Tag = TreeInfo.ToolTipOnly(ex.Message)
+                    UnhandledErrors.Nodes.Add(errorNode)
                     ' Disabled rows are left out of the full A-Z list.
                     thisRow("Enabled") = False
 
@@ -464,7 +464,6 @@ Public Class fv_MinorInjury
     ''' the Debug table. Only Diagnosis codes are checked here, never referrals.
     ''' </summary>
     Public Sub DebugPatient(ByVal patientKey As String)
-        Dim starttime As Date = Now
 
         Dim Drows() As DataRow = Me.AuditTable.Select("PatientKey = '" + patientKey + "'")
 
@@ -475,7 +474,7 @@ Public Class fv_MinorInjury
                 Dim consultationDay As Date = consultationDate.Date
 
                 Dim Readcode As String = CStr(Drow("Readcode"))
-                Dim newPatientRow As ServiceDebug.DebugPatient = minorInjuryDebug.addPatient(patientKey, consultationDay, Readcode)
+                Dim dbgPatient As ServiceDebug.DebugPatient = minorInjuryDebug.addPatient(patientKey, consultationDay, Readcode)
 
                 Dim patientcodes As DataTable = MainDataSet.Tables("ReadCodes").Clone
 
@@ -490,7 +489,7 @@ Public Class fv_MinorInjury
                 Dim otherRows() As DataRow = patientcodes.Select(ReadCodes.GetWhere("Diagnosis"))
                 Dim otherRowCount As Integer = otherRows.Length
 
-                Dim thisCriteria As ServiceDebug.debugCriteria = newPatientRow.newCriteria("Diagnosis", ReadCodes.GetWhere("Diagnosis"))
+                Dim thisCriteria As ServiceDebug.debugCriteria = dbgPatient.newCriteria("Diagnosis", ReadCodes.GetWhere("Diagnosis"))
                 If otherRowCount > 0 Then
 
 
@@ -515,8 +514,8 @@ Public Class fv_MinorInjury
     End Sub
 
     ''' <summary>
-    ''' Shows passed and failed consultations under two group nodes. Image 12 marks the pass group
-    ''' and 13 the fail group, and children use image 0.
+    ''' Shows passed and failed consultations under two group nodes. The pass icon marks the pass
+    ''' group and the fail icon the fail group, and children use image 0.
     ''' </summary>
     Private Sub groupByPass()
         ' The same TreeNode objects are reused by every view. A WinForms TreeNode can have only
@@ -524,12 +523,12 @@ Public Class fv_MinorInjury
         Me.Tab.clearTree()
 
         Dim passnode As New TreeNode
-        passnode.ImageIndex = 12
-        passnode.SelectedImageIndex = 12
+        passnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        passnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim failnode As New TreeNode
-        failnode.ImageIndex = 13
-        failnode.SelectedImageIndex = 13
+        failnode.ImageIndex = SVToolMain.TreeIcon.Fail
+        failnode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
 
 
         ' Rows that failed in DoAudit are disabled and have no node. The sort gives alphabetical
@@ -568,60 +567,60 @@ Public Class fv_MinorInjury
         Me.Tab.clearTree()
 
         Dim Bruisenode As New TreeNode("Bruises (" & Me.counts.GetCount("Bruises") & ")")
-        Bruisenode.ImageIndex = 12
-        Bruisenode.SelectedImageIndex = 12
+        Bruisenode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Bruisenode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Burnsnode As New TreeNode("Burns (" & Me.counts.GetCount("Burns") & ")")
-        Burnsnode.ImageIndex = 12
-        Burnsnode.SelectedImageIndex = 12
+        Burnsnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Burnsnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Dressingnode As New TreeNode("Dressings (" & Me.counts.GetCount("Dressings") & ")")
-        Dressingnode.ImageIndex = 12
-        Dressingnode.SelectedImageIndex = 12
+        Dressingnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Dressingnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim EyeInjurynode As New TreeNode("Eye Injury (" & Me.counts.GetCount("Ocular") & ")")
-        EyeInjurynode.ImageIndex = 12
-        EyeInjurynode.SelectedImageIndex = 12
+        EyeInjurynode.ImageIndex = SVToolMain.TreeIcon.Pass
+        EyeInjurynode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim ForeignBodiesnode As New TreeNode("Foreign Bodies (" & Me.counts.GetCount("Foreign Bodies") & ")")
-        ForeignBodiesnode.ImageIndex = 12
-        ForeignBodiesnode.SelectedImageIndex = 12
+        ForeignBodiesnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        ForeignBodiesnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Fracturesnode As New TreeNode("Fractures (" & Me.counts.GetCount("Fractures") & ")")
-        Fracturesnode.ImageIndex = 12
-        Fracturesnode.SelectedImageIndex = 12
+        Fracturesnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Fracturesnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim HeadInjurynode As New TreeNode("Head Injury (" & Me.counts.GetCount("Head Injury") & ")")
-        HeadInjurynode.ImageIndex = 12
-        HeadInjurynode.SelectedImageIndex = 12
+        HeadInjurynode.ImageIndex = SVToolMain.TreeIcon.Pass
+        HeadInjurynode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Laceratenode As New TreeNode("Lacerations (" & Me.counts.GetCount("Lacerations") & ")")
-        Laceratenode.ImageIndex = 12
-        Laceratenode.SelectedImageIndex = 12
+        Laceratenode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Laceratenode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Dislocationsnode As New TreeNode("Minor Dislocations (" & Me.counts.GetCount("Dislocations") & ")")
-        Dislocationsnode.ImageIndex = 12
-        Dislocationsnode.SelectedImageIndex = 12
+        Dislocationsnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Dislocationsnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim NonPenetratingnode As New TreeNode("Non Penetrating Foreign Bodies (" & Me.counts.GetCount("Non Pen. Foreign Bodies") & ")")
-        NonPenetratingnode.ImageIndex = 12
-        NonPenetratingnode.SelectedImageIndex = 12
+        NonPenetratingnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        NonPenetratingnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim FirstAidnode As New TreeNode("Non Simple Domestic First Aid (" & Me.counts.GetCount("first aid") & ")")
-        FirstAidnode.ImageIndex = 12
-        FirstAidnode.SelectedImageIndex = 12
+        FirstAidnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        FirstAidnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Suturingnode As New TreeNode("Suturing (" & Me.counts.GetCount("Suturing") & ")")
-        Suturingnode.ImageIndex = 12
-        Suturingnode.SelectedImageIndex = 12
+        Suturingnode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Suturingnode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Traumanode As New TreeNode("Trauma Head, Limbs or Feet (" & Me.counts.GetCount("trauma") & ")")
-        Traumanode.ImageIndex = 12
-        Traumanode.SelectedImageIndex = 12
+        Traumanode.ImageIndex = SVToolMain.TreeIcon.Pass
+        Traumanode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
 
         Dim Failnode As New TreeNode("Missing Diagnosis (" & Me.counts.GetCount("failed") & ")")
-        Failnode.ImageIndex = 13
-        Failnode.SelectedImageIndex = 13
+        Failnode.ImageIndex = SVToolMain.TreeIcon.Fail
+        Failnode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
 
         For Each Drow As DataRow In Me.AuditTable.Select("", "Surname, Forename, DateOfBirth")
 
@@ -631,8 +630,8 @@ Public Class fv_MinorInjury
             thisNode.SelectedImageIndex = 0
             thisNode.Collapse()
 
-            Dim [Type] As String = CStr(Drow("InjuryType"))
-            Select Case [Type]
+            Dim injuryType As String = CStr(Drow("InjuryType"))
+            Select Case injuryType
                 Case "Bruises"
                     Bruisenode.Nodes.Add(thisNode)
                 Case "Burns"
@@ -701,11 +700,11 @@ Public Class fv_MinorInjury
             Dim thisNode As TreeNode = Me.nodes.getNode(CInt(Drow("NodeID")))
             thisNode.Collapse()
             If Pass Then
-                thisNode.ImageIndex = 12
-                thisNode.SelectedImageIndex = 12
+                thisNode.ImageIndex = SVToolMain.TreeIcon.Pass
+                thisNode.SelectedImageIndex = SVToolMain.TreeIcon.Pass
             Else
-                thisNode.ImageIndex = 13
-                thisNode.SelectedImageIndex = 13
+                thisNode.ImageIndex = SVToolMain.TreeIcon.Fail
+                thisNode.SelectedImageIndex = SVToolMain.TreeIcon.Fail
             End If
 
             allNode.Nodes.Add(thisNode)
