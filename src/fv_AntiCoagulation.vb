@@ -35,8 +35,8 @@ Public Class fv_AntiCoagulation
 
     ''' <summary>
     ''' The amount claimed each month for a patient who meets every criterion. It is used for the
-    ''' export, the money summary and the financial record. The board's tariff is not in the
-    ''' evidence; this is the one place to set it.
+    ''' export, the money summary and the financial record. This is the one place to set the
+    ''' board's tariff.
     ''' </summary>
     Public Const Payment As Decimal = 9.3D
     ''' <summary>
@@ -539,15 +539,15 @@ Public Class fv_AntiCoagulation
                     End If
                     row("NodeID") = CShort(nodes.addNode(pNode))
                 Catch ex As Exception
-                    Dim csn As String = "<invalid surname>"
-                    Dim cfn As String = "<invalid forename>"
-                    Dim cDOB As String = "<invalid date of birth>"
-                    Dim cCHI As String = "<invalid CHInumber>"
-                    If Not IsDBNull(row("Surname")) Then csn = CStr(row("Surname"))
-                    If Not IsDBNull(row("Forename")) Then cfn = CStr(row("Forename"))
-                    If Not IsDBNull(row("DateOfBirth")) AndAlso IsDate(row("DateOfBirth")) Then cDOB = CDate(row("DateOfBirth")).ToString("dd/MM/yyyy")
-                    If Not IsDBNull(row("CHINumber")) Then cCHI = CStr(row("CHINumber"))
-                    Dim errorNode As New TreeNode(csn & "; " & cfn & "; DOB: " & cDOB & "; CHI: " & cCHI)
+                    Dim surname As String = "<invalid surname>"
+                    Dim forename As String = "<invalid forename>"
+                    Dim dob As String = "<invalid date of birth>"
+                    Dim chi As String = "<invalid CHInumber>"
+                    If Not IsDBNull(row("Surname")) Then surname = CStr(row("Surname"))
+                    If Not IsDBNull(row("Forename")) Then forename = CStr(row("Forename"))
+                    If Not IsDBNull(row("DateOfBirth")) AndAlso IsDate(row("DateOfBirth")) Then dob = CDate(row("DateOfBirth")).ToString("dd/MM/yyyy")
+                    If Not IsDBNull(row("CHINumber")) Then chi = CStr(row("CHINumber"))
+                    Dim errorNode As New TreeNode(surname & "; " & forename & "; DOB: " & dob & "; CHI: " & chi)
                     errorNode.Tag = TreeInfo.ToolTipOnly(ex.Message)
                     UnhandledErrors.Nodes.Add(errorNode)
                     row("Enabled") = False
@@ -668,8 +668,8 @@ Public Class fv_AntiCoagulation
 
     ''' <summary>Rows that hit Unhandled Errors have no node and are left out.</summary>
     Private Sub groupByPass()
-        Dim passNode As New TreeNode("Passed (" & counts.GetCount("Passed") & ")", 12, 12)
-        Dim failNode As New TreeNode("Failed (" & counts.GetCount("Failed") & ")", 13, 13)
+        Dim passNode As New TreeNode("Passed (" & counts.GetCount("Passed") & ")", SVToolMain.TreeIcon.Pass, SVToolMain.TreeIcon.Pass)
+        Dim failNode As New TreeNode("Failed (" & counts.GetCount("Failed") & ")", SVToolMain.TreeIcon.Fail, SVToolMain.TreeIcon.Fail)
         Dim excludedNode As New TreeNode("Not included (" & counts.GetCount("Excluded") & ")")
         excludedNode.Tag = TreeInfo.ToolTipOnly("These patients left the register or the practice list before the audit period, or have no current register entry.", "Not included")
         For Each row As DataRow In AuditTable.Select("Enabled = True", "Surname, Forename, DateOfBirth")

@@ -45,13 +45,13 @@ Public Class fv_FallsPrevention
         readcodes.AddTrigger("3986.") 'fall Dx
 
         'Event (timed up and go) Status
-        readcodes.Add("TUAG", "Timed up and go: Abnormal", 1, New String(0) {"3985."}) 'abnormal
+        readcodes.Add("TUAG", "Timed up and go: Abnormal", 1, "3985.") 'abnormal
         ' The flag numbers matter: DoAudit counts flag 1 as abnormal and flag 2 as normal, so a
         ' new TUAG code with any other flag adds to neither tally.
-        readcodes.Add("TUAG", "Timed up and go: Normal", 2, New String(0) {"3984."}) 'Normal
+        readcodes.Add("TUAG", "Timed up and go: Normal", 2, "3984.") 'Normal
 
         'Falls Assessment required
-        readcodes.Add("Assessment", "", 0, New String(0) {"38A.."}) 'assess falls risk
+        readcodes.Add("Assessment", "", 0, "38A..") 'assess falls risk
     End Sub
 
     Public Sub ToggleErrors(ByVal state As Boolean)
@@ -116,20 +116,19 @@ Public Class fv_FallsPrevention
             Dim row As DataRow
             For Each row In AuditTable.Rows
                 Try
-                    Dim pknum As String, surname, forename As String
+                    Dim chi As String, surname, forename As String
                     Dim dob As Date, readcode, patientKey As String
                     Dim inclusionDate As Date
                     Dim include As Boolean = True
                     surname = StrConv(CType(row("Surname"), String), VbStrConv.ProperCase)
                     forename = StrConv(CType(row("Forename"), String), VbStrConv.ProperCase)
                     dob = CType(row("DateOfBirth"), Date)
-                    pknum = ""
-                    If Not IsDBNull(row("CHINumber")) Then pknum = CType(row("CHINumber"), String)
+                    chi = ""
+                    If Not IsDBNull(row("CHINumber")) Then chi = CType(row("CHINumber"), String)
 
-                    Dim semiFinal As Date = CType(row("StartDate"), Date)
                     ' The time part is dropped so that the same-day TUAG match and the 28-day
                     ' window compare whole days only.
-                    inclusionDate = semiFinal.Date
+                    inclusionDate = CType(row("StartDate"), Date).Date
                     readcode = CType(row("Readcode"), String)
 
                     patientKey = CType(row("PatientKey"), String)
@@ -146,7 +145,7 @@ Public Class fv_FallsPrevention
                         ' with only older rows still reports no patients.
                         a_noPatients = False
                         SetStatusText("Falls Prevention: Auditing " & surname & ", " & forename)
-                        Dim info As New TreeInfo(surname, forename, dob, pknum, patientKey, "Falls Prevention")
+                        Dim info As New TreeInfo(surname, forename, dob, chi, patientKey, "Falls Prevention")
                         Dim treePatientNode As New TreeNode
                         treePatientNode.Text = inclusionDate.ToString("dd/MM/yyyy") & " - " & info.NodeText()
                         treePatientNode.ForeColor = Color.BlueViolet
@@ -157,15 +156,15 @@ Public Class fv_FallsPrevention
 
 
                         'make a small patient specific readcode list for TUAG
-                        Dim prows() As DataRow
+                        Dim patientRows() As DataRow
                         Dim rows() As DataRow
                         ' This copies just this patient's codes into a small table. The TUAG and
                         ' assessment searches below then scan only those codes.
-                        Dim prc As DataTable = MainDataSet.Tables("ReadCodes").Clone
-                        prows = MainDataSet.Tables("ReadCodes").Select("patientkey = '" & patientKey & "'")
+                        Dim patientCodes As DataTable = MainDataSet.Tables("ReadCodes").Clone
+                        patientRows = MainDataSet.Tables("ReadCodes").Select("patientkey = '" & patientKey & "'")
                         Dim r As DataRow
-                        For Each r In prows
-                            prc.ImportRow(r)
+                        For Each r In patientRows
+                            patientCodes.ImportRow(r)
                         Next
 
                         Dim extension As String = ""
@@ -189,7 +188,7 @@ Public Class fv_FallsPrevention
                         End If
 
                         'find latest TUAG
-                        rows = prc.Select(readcodes.GetWhere("TUAG"), "StartDate DESC")
+                        rows = patientCodes.Select(readcodes.GetWhere("TUAG"), "StartDate DESC")
 
                         Dim rc As DataRow
 
@@ -253,10 +252,10 @@ Public Class fv_FallsPrevention
                         treePatientNode.Nodes.Insert(0, tuagNode)
 
                         'now look for falls assessment
-                        rows = prc.Select(readcodes.GetWhere("Assessment"), "StartDate DESC")
-                        Dim roww As DataRow
-                        For Each roww In rows
-                            Dim countDate As Date = CType(roww("StartDate"), Date).Date
+                        rows = patientCodes.Select(readcodes.GetWhere("Assessment"), "StartDate DESC")
+                        Dim assessmentRow As DataRow
+                        For Each assessmentRow In rows
+                            Dim countDate As Date = CType(assessmentRow("StartDate"), Date).Date
                             ' Both ends of the window are included. A diagnosis on 01/04 accepts
                             ' assessments from 01/04 through 29/04. Because rows run newest first,
                             ' the latest one in the window is shown and counted, once per patient
@@ -295,10 +294,10 @@ Public Class fv_FallsPrevention
                     End If
                     If Not IsDBNull(row("CHINumber")) Then CHInumber = CType(row("CHINumber"), String)
 
-                    Dim treeNode As New TreeNode
-                    treeNode.Text = surname & "; " & forename & "; DOB: " & dob & "; CHI: " & CHInumber
-                    treeNode.Tag = TreeInfo.ToolTipOnly(ex.Message)
-                    UnhandledErrors.Nodes.Add(treeNode)
+                    Dim errorNode As New TreeNode
+                    errorNode.Text = surname & "; " & forename & "; DOB: " & dob & "; CHI: " & CHInumber
+                    errorNode.Tag = TreeInfo.ToolTipOnly(ex.Message)
+                    UnhandledErrors.Nodes.Add(errorNode)
                     ' Disabling the row keeps it out of the tree. It may already have Included set
                     ' to True, and the grouping filters also test Enabled.
                     row("Enabled") = False

@@ -20,7 +20,7 @@ Imports EScroSVNew.SVToolMain
 '''   residential institution); Carer = the free text of the newest "Has a carer" code, or its
 '''   description when there is no text; Kin = the free text of the newest next-of-kin code;
 '''   Support and Incapacity = a code of that group exists. Support, Kin and Incapacity have no
-'''   Read code registered yet, as none was known for certain, so they read as not recorded.
+'''   Read code registered, so they read as not recorded.
 '''   Age = age in completed years at AuditEnd.
 ''' - A row that cannot be read (e.g. no date of birth) is listed under "Unhandled Errors" and
 '''   disabled.
@@ -171,15 +171,15 @@ Public Class fv_LearningDisabilities
                         ' An older register code of a patient already listed.
                         row("Enabled") = False
                     Else
-                        Dim pknum As String = ""
+                        Dim chi As String = ""
                         Dim surname As String = StrConv(CType(row("Surname"), String), VbStrConv.ProperCase)
                         Dim forename As String = StrConv(CType(row("Forename"), String), VbStrConv.ProperCase)
                         Dim dob As Date = CType(row("DateOfBirth"), Date)
-                        If Not IsDBNull(row("CHINumber")) Then pknum = CType(row("CHINumber"), String)
+                        If Not IsDBNull(row("CHINumber")) Then chi = CType(row("CHINumber"), String)
                         Dim age As Short = CShort(GetAge(dob, AuditEnd))
 
                         SetStatusText("Learning Disabilities: Auditing " & surname & ", " & forename)
-                        Dim info As New TreeInfo(surname, forename, dob, pknum, patientKey, "Learning Disabilities")
+                        Dim info As New TreeInfo(surname, forename, dob, chi, patientKey, "Learning Disabilities")
                         Dim treePatientNode As New TreeNode
                         treePatientNode.Text = info.NodeText()
                         treePatientNode.ForeColor = Color.BlueViolet
@@ -188,17 +188,17 @@ Public Class fv_LearningDisabilities
                         info.ToolTipTitle = surname & ", " & forename
 
                         ' This patient's codes up to the end of the period.
-                        Dim prc As DataTable = MainDataSet.Tables("ReadCodes").Clone
+                        Dim patientCodes As DataTable = MainDataSet.Tables("ReadCodes").Clone
                         Dim r As DataRow
                         For Each r In MainDataSet.Tables("ReadCodes").Select("patientkey = '" & patientKey & "'")
-                            If CType(r("StartDate"), Date).Date <= AuditEnd Then prc.ImportRow(r)
+                            If CType(r("StartDate"), Date).Date <= AuditEnd Then patientCodes.ImportRow(r)
                         Next
 
                         addNode(treePatientNode, TreeIcon.greenTick, "Age: " & age, , , Color.DarkGreen)
 
                         Dim diagnosis As String = ""
                         Dim severity As Integer = 0
-                        Dim rc As DataRow = Newest(prc, "Diagnosis")
+                        Dim rc As DataRow = Newest(patientCodes, "Diagnosis")
                         If rc Is Nothing Then
                             addNode(treePatientNode, TreeIcon.redCross, "Diagnosis: not recorded", , , Color.Red)
                         Else
@@ -214,7 +214,7 @@ Public Class fv_LearningDisabilities
 
                         Dim living As String = ""
                         Dim livingFlag As Integer = 0
-                        rc = Newest(prc, "Living")
+                        rc = Newest(patientCodes, "Living")
                         If rc Is Nothing Then
                             addNode(treePatientNode, TreeIcon.redCross, "Living: not recorded", , , Color.Red)
                         Else
@@ -223,28 +223,28 @@ Public Class fv_LearningDisabilities
                             addNode(treePatientNode, TreeIcon.greenTick, "Living: " & living & " (" & CType(rc("StartDate"), Date).ToString("dd/MM/yyyy") & ")", , , Color.DarkGreen)
                         End If
 
-                        Dim support As Boolean = Newest(prc, "Support") IsNot Nothing
+                        Dim support As Boolean = Newest(patientCodes, "Support") IsNot Nothing
                         If support Then
                             addNode(treePatientNode, TreeIcon.greenTick, "Support: yes", , , Color.DarkGreen)
                         Else
                             addNode(treePatientNode, TreeIcon.redCross, "Support: none recorded", , , Color.Red)
                         End If
 
-                        Dim kin As String = TextOf(Newest(prc, "Kin"), False)
+                        Dim kin As String = TextOf(Newest(patientCodes, "Kin"), False)
                         If kin = "" Then
                             addNode(treePatientNode, TreeIcon.redCross, "Next of kin: not recorded", , , Color.Red)
                         Else
                             addNode(treePatientNode, TreeIcon.greenTick, "Next of kin: " & kin, , , Color.DarkGreen)
                         End If
 
-                        Dim carer As String = TextOf(Newest(prc, "Carer"), True)
+                        Dim carer As String = TextOf(Newest(patientCodes, "Carer"), True)
                         If carer = "" Then
                             addNode(treePatientNode, TreeIcon.redCross, "Carer: none recorded", , , Color.Red)
                         Else
                             addNode(treePatientNode, TreeIcon.greenTick, "Carer: " & carer, , , Color.DarkGreen)
                         End If
 
-                        Dim incapacity As Boolean = Newest(prc, "Incapacity") IsNot Nothing
+                        Dim incapacity As Boolean = Newest(patientCodes, "Incapacity") IsNot Nothing
                         If incapacity Then
                             addNode(treePatientNode, TreeIcon.greenTick, "Adults with incapacity: certificate or assessment recorded", , , Color.DarkGreen)
                         Else
@@ -292,10 +292,10 @@ Public Class fv_LearningDisabilities
                     End If
                     If Not IsDBNull(row("CHINumber")) Then CHInumber = CType(row("CHINumber"), String)
 
-                    Dim treeNode As New TreeNode
-                    treeNode.Text = surname & "; " & forename & "; DOB: " & dob & "; CHI: " & CHInumber
-                    treeNode.Tag = TreeInfo.ToolTipOnly(ex.Message)
-                    UnhandledErrors.Nodes.Add(treeNode)
+                    Dim errorNode As New TreeNode
+                    errorNode.Text = surname & "; " & forename & "; DOB: " & dob & "; CHI: " & CHInumber
+                    errorNode.Tag = TreeInfo.ToolTipOnly(ex.Message)
+                    UnhandledErrors.Nodes.Add(errorNode)
                     ' Disabling the row keeps it out of the tree.
                     row("Enabled") = False
                 End Try
@@ -338,8 +338,8 @@ Public Class fv_LearningDisabilities
     End Function
 
     ''' <summary>The patient's newest code of a group, or Nothing.</summary>
-    Private Function Newest(ByVal prc As DataTable, ByVal group As String) As DataRow
-        Dim rows() As DataRow = prc.Select(readcodes.GetWhere(group), "StartDate DESC")
+    Private Function Newest(ByVal patientCodes As DataTable, ByVal group As String) As DataRow
+        Dim rows() As DataRow = patientCodes.Select(readcodes.GetWhere(group), "StartDate DESC")
         If rows.Length = 0 Then Return Nothing
         Return rows(0)
     End Function

@@ -47,7 +47,7 @@ Public Class fv_MinorSurgery
     Private WithEvents radioBtnByPass As New RadioButton, radioBtnFullList As New RadioButton
     Private WithEvents radioBtnByProcedure As New RadioButton
 #End Region
-#Region "Base class correction"
+#Region "Audit data"
     Protected MainDataSet As DataSet
     Protected AuditTable As DataTable
 #End Region
@@ -141,8 +141,8 @@ Public Class fv_MinorSurgery
     ''' </summary>
     Private Function GetPatient(ByVal PatientRow As DataRow, Optional ByVal CreateNew As Boolean = True) As Patient
         Dim SearchKey As String = PatientRow("PatientKey")
-        For Each NewPatient As Patient In MinSur_Patients
-            If NewPatient.PatientKey = SearchKey Then Return NewPatient
+        For Each ExistingPatient As Patient In MinSur_Patients
+            If ExistingPatient.PatientKey = SearchKey Then Return ExistingPatient
         Next
         If CreateNew Then
             Dim NewPatient As New Patient(PatientRow)
@@ -341,23 +341,22 @@ Public Class fv_MinorSurgery
                         End Try
                     Next
 
-                    Dim ThisTreeStructure As TreeNode = Nothing
                     ' All three lists are sorted newest first. The consent loops rely on this to
                     ' take the latest qualifying entry.
-                    Dim ProcedureStart() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Procedure"), "StartDate DESC")
+                    Dim ProcedureRows() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Procedure"), "StartDate DESC")
                     Dim PassConsentCut() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Consent", 1), "StartDate DESC")
                     Dim PassConsentInject() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Consent", 2), "StartDate DESC")
-                    Dim procedure As Integer = 0
+                    Dim procedureType As Integer = 0
                     Dim FoundProcedure As Boolean = False
 
-                    If ProcedureStart.Length > 0 Then
+                    If ProcedureRows.Length > 0 Then
                         Dim AddedIncision As Boolean = False
                         Dim AddedExcision As Boolean = False
                         Dim AddedInjection As Boolean = False
                         Dim AddedRing As Boolean = False
                         Dim AddedImplanonIns As Boolean = False
                         Dim AddedImplanonRem As Boolean = False
-                        For Each ProcedureRecord As DataRow In ProcedureStart
+                        For Each ProcedureRecord As DataRow In ProcedureRows
                             Dim ProcedureDate As DateTime = CType(ProcedureRecord.Item("StartDate"), Date).Date
                             ' Only procedure records dated on the claim date count. Both dates
                             ' have their time dropped, so a record at any time that day matches.
@@ -371,8 +370,8 @@ Public Class fv_MinorSurgery
                                 ' The flag returned here is the procedure type, 1 to 6, as
                                 ' registered in the constructor. It drives every Select Case
                                 ' below, AddResult and Procedure.ProcedureName.
-                                procedure = ReadCodes.GetFlag(CType(ProcedureRecord.Item("readCode"), String))
-                                Select Case procedure
+                                procedureType = ReadCodes.GetFlag(CType(ProcedureRecord.Item("readCode"), String))
+                                Select Case procedureType
                                     Case 1 'Incision
                                         If AddedIncision Then Duplicate = True
                                     Case 2 'Excision
@@ -395,10 +394,10 @@ Public Class fv_MinorSurgery
                                     ' When several procedure types share one claim date, the Type
                                     ' and Procedure columns of the audit row keep the last one
                                     ' processed.
-                                    AuditRow.Item("Type") = procedure
+                                    AuditRow.Item("Type") = procedureType
                                     'Check for any diagnosis codes prior to addition of procedure as they are not mandatory
-                                    If procedure >= 1 AndAlso procedure <= 3 Then 'Cut or injection
-                                        Dim DiagCodes() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Diagnosis", procedure), "StartDate DESC")
+                                    If procedureType >= 1 AndAlso procedureType <= 3 Then 'Cut or injection
+                                        Dim DiagCodes() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Diagnosis", procedureType), "StartDate DESC")
                                         If DiagCodes.Length > 0 Then
                                             For Each DiagCodeRow As DataRow In DiagCodes
                                                 Dim DiagCodeDate As DateTime = CType(DiagCodeRow.Item("StartDate"), Date).Date
@@ -420,7 +419,7 @@ Public Class fv_MinorSurgery
                                     Dim ClaimValue As Double = 0
                                     Dim TreeRoot As String = ""
 
-                                    PatientsProcedure.ProcedureType = procedure
+                                    PatientsProcedure.ProcedureType = procedureType
                                     PatientsProcedure.ProcedureReadCode = ProcedureRecord.Item("ReadCode")
                                     ' Starting from an empty list means a type outside 1 to 6
                                     ' finds no consent and fails.
@@ -430,7 +429,7 @@ Public Class fv_MinorSurgery
                                     ' excision and implant removal are valued at PaymentCut,
                                     ' injection at PaymentInj, ring at paymentRing and insertion
                                     ' at PaymentIUCDfit.
-                                    Select Case procedure
+                                    Select Case procedureType
                                         Case 1 'Incision
                                             AuditRow.Item("Procedure") = "Incision"
                                             counts.Incriment("Incision")
@@ -524,7 +523,7 @@ Public Class fv_MinorSurgery
                                         ' failed procedures. They feed the money summary and the
                                         ' budget comparisons.
                                         PassValue += ClaimValue
-                                        Select Case procedure
+                                        Select Case procedureType
                                             Case 1 'Incision
                                                 counts.Incriment("IncisionPass")
                                             Case 2 'Excision
@@ -541,7 +540,7 @@ Public Class fv_MinorSurgery
                                     Else
                                         AuditRow.Item("Pass") = False
                                         counts.Incriment("Fail")
-                                        Select Case procedure
+                                        Select Case procedureType
                                             Case 1 'Incision
                                                 counts.Incriment("IncisionFail")
                                             Case 2 'Excision
@@ -565,7 +564,7 @@ Public Class fv_MinorSurgery
                                     ' A procedure reaching this point was found on the claim date,
                                     ' so the procedure criterion is passed as True and only
                                     ' consent decides the result.
-                                    AddResult(P, procedure, True, AddedConsent, EntryDate)
+                                    AddResult(P, procedureType, True, AddedConsent, EntryDate)
                                 End If
                             End If
                         Next
@@ -805,8 +804,8 @@ Public Class fv_MinorSurgery
         If FoundRows.Length > 0 Then
             For Each PatientRow As DataRow In FoundRows
                 Dim entryDate As DateTime = CType(PatientRow.Item("StartDate"), Date).Date
-                Dim PatientKeyString As String = CType(PatientRow.Item("Readcode"), String)
-                Dim DebugUpdate As ServiceDebug.DebugPatient = MinorSurgDebug.addPatient(patientkey, entryDate, PatientKeyString)
+                Dim TriggerReadCode As String = CType(PatientRow.Item("Readcode"), String)
+                Dim DebugUpdate As ServiceDebug.DebugPatient = MinorSurgDebug.addPatient(patientkey, entryDate, TriggerReadCode)
                 'Create a list of all read codes of the patient
                 Dim patientReadCodes As DataTable = MainDataSet.Tables("ReadCodes").Clone
                 For Each row As DataRow In MainDataSet.Tables("ReadCodes").Select("patientkey = '" & patientkey & "'")
@@ -816,13 +815,13 @@ Public Class fv_MinorSurgery
                 Dim NewCriteriaObject As ServiceDebug.debugCriteria = DebugUpdate.newCriteria("Procedure", ReadCodes.GetWhere("Procedure"))
                 ' Sorting by date and then read code puts repeated codes on one date next to each
                 ' other, which the duplicate test below relies on.
-                Dim LabellingCriteria() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Procedure"), "StartDate DESC, ReadCode ASC")
+                Dim CriteriaRows() As DataRow = patientReadCodes.Select(ReadCodes.GetWhere("Procedure"), "StartDate DESC, ReadCode ASC")
                 Dim ConsentCutCriteria As Boolean = False
                 Dim ConsentInjectionCriteria As Boolean = False
                 Dim PreviousReadcode As String = ""
-                If LabellingCriteria.Length > 0 Then
+                If CriteriaRows.Length > 0 Then
                     'Cycles for every Minor Surgery Readcode
-                    For Each CriteriaRow As DataRow In LabellingCriteria
+                    For Each CriteriaRow As DataRow In CriteriaRows
                         Dim CriteriaDate As DateTime = CType(CriteriaRow.Item("StartDate"), Date).Date
                         Dim EventText As String = ""
                         If CriteriaDate > entryDate Then EventText = "After date enhanced service"
@@ -851,10 +850,10 @@ Public Class fv_MinorSurgery
                     ConsentReadcodes = ReadCodes.GetWhere("Consent")
                 End If
                 NewCriteriaObject = DebugUpdate.newCriteria("Consent", ConsentReadcodes)
-                LabellingCriteria = patientReadCodes.Select(ConsentReadcodes, "StartDate DESC")
-                If LabellingCriteria.Length > 0 Then
+                CriteriaRows = patientReadCodes.Select(ConsentReadcodes, "StartDate DESC")
+                If CriteriaRows.Length > 0 Then
                     'Cycles for every consent readcode
-                    For Each CriteriaRow As DataRow In LabellingCriteria
+                    For Each CriteriaRow As DataRow In CriteriaRows
                         Dim CriteriaDate As DateTime = CType(CriteriaRow.Item("StartDate"), Date).Date
                         Dim EventText As String = ""
                         If CriteriaDate > entryDate Then EventText = "After procedure"
