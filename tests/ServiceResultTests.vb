@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Each service's audit of the sample practice, read from its tab after a month run, and the rules
-''' the slips broke.
+''' the audits rest on.
 ''' </summary>
 Public Class ServiceResultTests
 
@@ -27,7 +27,6 @@ Public Class ServiceResultTests
     Public Sub AlcoholBIGroupsPatientsByStage()
         Using d As New AppDriver
             d.RunMonth(11)
-            Dim tree As TreeView = AppDriver.Tree(d.Tab("Alcohol BI"))
             Dim stage As Func(Of String, String) = Function(surname) AppDriver.Node(d.Tab("Alcohol BI"), surname).Parent.Text
             Assert.Equal("Brief Intervention Provided and Awaiting Follow-Up", stage("Paterson"))
             Assert.Equal("No Screening", stage("Quinn"))
@@ -55,7 +54,7 @@ Public Class ServiceResultTests
             Dim failed As TreeNode = AppDriver.Node(d.Tab("GP Prescribing Service"), "Failed")
             Assert.Contains(failed.Nodes.Cast(Of TreeNode), Function(n) n.Text.Contains("Thomson"))
             Dim smr As TreeNode = AppDriver.Nodes(AppDriver.Node(d.Tab("GP Prescribing Service"), "Thomson").Nodes).First(Function(n) n.Text.Contains("SMR"))
-            Assert.Equal(13, smr.ImageIndex)
+            Assert.Equal(CInt(EScroSVNew.SVToolMain.TreeIcon.Fail), smr.ImageIndex)
         End Using
     End Sub
 

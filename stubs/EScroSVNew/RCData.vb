@@ -33,18 +33,18 @@ Public Class RCData
     Friend Shared Sub AddColumns(ByVal table As DataTable, ByVal spec As String)
         For Each item As String In spec.Split(","c)
             Dim parts() As String = item.Split(":"c)
-            Dim type As Type = GetType(String)
+            Dim columnType As Type = GetType(String)
             If parts.Length > 1 Then
                 Select Case parts(1)
-                    Case "Date" : type = GetType(DateTime)
-                    Case "Boolean" : type = GetType(Boolean)
-                    Case "Integer" : type = GetType(Integer)
-                    Case "Decimal" : type = GetType(Decimal)
-                    Case "Double" : type = GetType(Double)
+                    Case "Date" : columnType = GetType(DateTime)
+                    Case "Boolean" : columnType = GetType(Boolean)
+                    Case "Integer" : columnType = GetType(Integer)
+                    Case "Decimal" : columnType = GetType(Decimal)
+                    Case "Double" : columnType = GetType(Double)
                     Case Else : Throw New ArgumentException("Unknown column type " & parts(1))
                 End Select
             End If
-            table.Columns.Add(parts(0), type)
+            table.Columns.Add(parts(0), columnType)
         Next
     End Sub
 
